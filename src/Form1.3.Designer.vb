@@ -64,4 +64,5 @@ Partial Class Form1
     Friend WithEvents rdoModelS70E As System.Windows.Forms.RadioButton
     Friend WithEvents txtDSP As System.Windows.Forms.TextBox
     Friend WithEvents lblDSP As System.Windows.Forms.Label
+    Friend WithEvents HelpToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
 End Class

@@ -8,7 +8,6 @@ Partial Public Class Form1
     Private Const TITLE_STRING_IND_TARGET As String = "通信相手選択"
     Private Const TITLE_STRING_EMG_TARGET As String = "緊急相手選択"
     Private Const TITLE_STRING_SUB_TARGET As String = "直通相手選択"
-    Private Const TITLE_STRING_SHORTCUT As String = "短縮キー動作,短縮動作"
     Private Const TITLE_STRING_BT_SPK_IN As String = "BT接続時本体SP"
     Private Const TITLE_STRING_BT_UD_KEY As String = "BTﾏｲｸ▲/▼ｷｰ"
     Private Const TITLE_STRING_BT_NC As String = "BTﾏｲｸﾉｲｽﾞｷｬﾝｾﾗ"

@@ -19,6 +19,7 @@ Partial Class Form1
         Me.SaveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.WriteToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.WriteALLDataToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HelpToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.TabCH = New System.Windows.Forms.TabPage()
         Me.lblAppearRptCh = New System.Windows.Forms.Label()
         Me.cmbAppearRptCh = New System.Windows.Forms.ComboBox()
@@ -196,7 +197,7 @@ Partial Class Form1
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.WriteToolStripMenuItem})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileToolStripMenuItem, Me.WriteToolStripMenuItem, Me.HelpToolStripMenuItem1})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(1564, 24)
@@ -234,6 +235,11 @@ Partial Class Form1
         Me.WriteALLDataToolStripMenuItem.Name = "WriteALLDataToolStripMenuItem"
         Me.WriteALLDataToolStripMenuItem.Size = New System.Drawing.Size(195, 22)
         Me.WriteALLDataToolStripMenuItem.Text = "無線機に設定を書き込む"
+        '
+        'HelpToolStripMenuItem1
+        '
+        Me.HelpToolStripMenuItem1.Name = "HelpToolStripMenuItem1"
+        Me.HelpToolStripMenuItem1.Text = "Help"
         '
         'TabCH
         '

@@ -102,7 +102,7 @@ Module SerialIO
         intTxLen = Len(strTx)
 
         '読み捨て
-        strRx = port.ReadExisting()
+        If port.BytesToRead > 0 Then strRx = port.ReadExisting()
 
         'データを送信
         port.Write(strTx)
@@ -120,7 +120,7 @@ Module SerialIO
             Application.DoEvents()
 
             '受信データがあるまで追加
-            strRx = strRx + port.ReadExisting()
+            If port.BytesToRead > 0 Then strRx = strRx + port.ReadExisting()
 
             ' Done once the buffer holds <CR><LF>, text with no <LF>, <CR><LF>; a lone
             ' "OK<CR><LF>" does not match and waits out the timeout.

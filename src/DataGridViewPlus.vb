@@ -1,0 +1,4 @@
+Public Class DataGridViewPlus
+    Inherits DataGridView
+
+End Class
