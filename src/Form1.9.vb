@@ -58,7 +58,7 @@ Partial Public Class Form1
 
         For idx = 0 To strScrEx.Length - 1
             If dgv.Item(5, ch - 1).Value = strScrEx(idx) Then
-                str = idx.ToString("X4")
+                str = (idx + 1).ToString("X4")
                 Mid(strCh(ch), 23, 2) = Mid(str, 1, 2)
                 Mid(strCh(ch), 21, 2) = Mid(str, 3, 2)
                 Exit For

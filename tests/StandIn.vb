@@ -1,0 +1,52 @@
+Imports System.Diagnostics
+Imports System.Threading
+
+' Starts the stand-in radio (stubs/radio) behind /dev/ttyUSB0 with socat, its state in a new
+' folder, and stops it again.
+Friend Class StandIn
+    Implements IDisposable
+
+    Public Const Port As String = "/dev/ttyUSB0"
+    Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "radio-" & Guid.NewGuid().ToString("N"))
+    Private socat As Process
+
+    ' state: radio.txt lines, memory: bytes to lay at their addresses in the 64 KiB memory.
+    Sub New(Optional state As String = "", Optional memory As Dictionary(Of Integer, Byte()) = Nothing)
+        Directory.CreateDirectory(Dir)
+        If state <> "" Then File.WriteAllText(Path.Combine(Dir, "radio.txt"), state)
+        If memory IsNot Nothing Then
+            Dim mem(&HFFFF) As Byte
+            For Each kv In memory
+                Array.Copy(kv.Value, 0, mem, kv.Key, kv.Value.Length)
+            Next
+            File.WriteAllBytes(Path.Combine(Dir, "memory.bin"), mem)
+        End If
+        Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Radio.exe")
+        If File.Exists(Port) Then File.Delete(Port)
+        socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & Port & ",raw,echo=0 EXEC:""mono " & exe & " " & Dir & """") With {.UseShellExecute = False})
+        Dim deadline As Date = Now.AddSeconds(20)
+        Do Until File.Exists(Port) AndAlso File.Exists(Path.Combine(Dir, "radio.txt"))
+            If Now > deadline Then Throw New TimeoutException("stand-in radio")
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    Function Memory() As Byte()
+        Return File.ReadAllBytes(Path.Combine(Dir, "memory.bin"))
+    End Function
+
+    Function Firmware() As Byte()
+        Return File.ReadAllBytes(Path.Combine(Dir, "firmware.bin"))
+    End Function
+
+    Function State() As String()
+        Return File.ReadAllLines(Path.Combine(Dir, "radio.txt"))
+    End Function
+
+    Sub Dispose() Implements IDisposable.Dispose
+        If Not socat.HasExited Then socat.Kill()
+        socat.WaitForExit()
+        If File.Exists(Port) Then File.Delete(Port)
+    End Sub
+
+End Class
