@@ -11,7 +11,7 @@ Public Class FormTests
 
     Private Shared Function TempFile(ext As String, ParamArray lines() As String) As String
         Dim p As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ext)
-        If lines.Length > 0 Then File.WriteAllLines(p, lines, Text.Encoding.GetEncoding("shift_jis"))
+        If lines.Length > 0 Then File.WriteAllLines(p, lines, System.Text.Encoding.GetEncoding("shift_jis"))
         Return p
     End Function
 

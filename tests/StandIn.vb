@@ -10,8 +10,9 @@ Friend Class StandIn
     Public ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "radio-" & Guid.NewGuid().ToString("N"))
     Private socat As Process
 
-    ' state: radio.txt lines, memory: bytes to lay at their addresses in the 64 KiB memory.
-    Sub New(Optional state As String = "", Optional memory As Dictionary(Of Integer, Byte()) = Nothing)
+    ' state: radio.txt lines, memory: bytes to lay at their addresses in the 64 KiB memory, silent:
+    ' a port with no radio behind it.
+    Sub New(Optional state As String = "", Optional memory As Dictionary(Of Integer, Byte()) = Nothing, Optional silent As Boolean = False)
         Directory.CreateDirectory(Dir)
         If state <> "" Then File.WriteAllText(Path.Combine(Dir, "radio.txt"), state)
         If memory IsNot Nothing Then
@@ -23,9 +24,10 @@ Friend Class StandIn
         End If
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Radio.exe")
         If File.Exists(Port) Then File.Delete(Port)
-        socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & Port & ",raw,echo=0 EXEC:""mono " & exe & " " & Dir & """") With {.UseShellExecute = False})
+        Dim program As String = If(silent, "sleep 600", "mono " & exe & " " & Dir)
+        socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & Port & ",raw,echo=0 EXEC:""" & program & """") With {.UseShellExecute = False})
         Dim deadline As Date = Now.AddSeconds(20)
-        Do Until File.Exists(Port) AndAlso File.Exists(Path.Combine(Dir, "radio.txt"))
+        Do Until File.Exists(Port) AndAlso (silent OrElse File.Exists(Path.Combine(Dir, "radio.txt")))
             If Now > deadline Then Throw New TimeoutException("stand-in radio")
             Thread.Sleep(50)
         Loop
