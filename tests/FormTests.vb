@@ -58,16 +58,7 @@ Public Class FormTests
     Sub SaveWritesAFileThatOpensToTheSameValues()
         Dim file = TempFile(".M80")
         WithForm(Sub(f)
-                     f.dgv(0, 3).Value = "XYZ"
-                     f.dgv(1, 9).Value = "2W"
-                     f.dgv(5, 3).Value = "05"
-                     f.IdGrid(0, 6).Value = "HANAKO"
-                     Setting(f, "ベル機能").SelectedIndex = 1
-                     f.chkMasterPIN.Checked = True
-                     f.cmbMasterPIN.SelectedIndex = 4321
-                     f.cmbMasterPINlimit.SelectedIndex = 2
-                     f.txtSMS1.Text = "到着"
-                     f.txtOpen1.Text = "BYE"
+                     EnterValues(f)
                      Dim messages As New List(Of String)
                      Dim tm = Answering(messages, file)
                      f.SaveToolStripMenuItem.PerformClick()
@@ -76,16 +67,7 @@ Public Class FormTests
         Assert.Contains("CH04:", System.IO.File.ReadAllText(file))
         WithForm(Sub(f)
                      OpenFile(f, file)
-                     Assert.Equal("XYZ", f.dgv(0, 3).Value)
-                     Assert.Equal("2W", f.dgv(1, 9).Value)
-                     Assert.Equal("05", f.dgv(5, 3).Value)
-                     Assert.Equal("HANAKO", f.IdGrid(0, 6).Value)
-                     Assert.Equal(1, Setting(f, "ベル機能").SelectedIndex)
-                     Assert.True(f.chkMasterPIN.Checked)
-                     Assert.Equal({4321, 2}, {f.cmbMasterPIN.SelectedIndex, f.cmbMasterPINlimit.SelectedIndex})
-                     Assert.False(f.chkSetmodePIN.Checked)
-                     Assert.Equal("到着", f.txtSMS1.Text.TrimEnd(ChrW(0)))
-                     Assert.Equal("BYE", f.txtOpen1.Text)
+                     AssertEnteredValues(f)
                  End Sub)
     End Sub
 

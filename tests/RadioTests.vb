@@ -57,16 +57,7 @@ Public Class RadioTests
     Sub WriteStoresWhatTheFormShowsAndReadsBackTheSame()
         Using radio As New StandIn()
             OnRadio(Sub(f, messages)
-                        Service(f)
-                        f.dgv(0, 3).Value = "XYZ"
-                        f.dgv(1, 3).Value = "2W"
-                        f.IdGrid(0, 6).Value = "HANAKO"
-                        Setting(f, "ベル機能").SelectedIndex = 1
-                        f.chkMasterPIN.Checked = True
-                        f.cmbMasterPIN.SelectedIndex = 4321
-                        f.cmbMasterPINlimit.SelectedIndex = 2
-                        f.txtSMS1.Text = "到着"
-                        f.txtOpen1.Text = "BYE"
+                        EnterValues(Service(f))
                         f.chkScrSp.Checked = True
                         f.cmbScrSpType.SelectedIndex = 2
                         f.cmbScrSpGrp.SelectedIndex = 9
@@ -77,7 +68,7 @@ Public Class RadioTests
                         Assert.Empty(messages)
                     End Sub)
             Dim mem = radio.Memory()
-            Assert.Equal(2, mem(&H2080 + 2))
+            Assert.Equal({2, 5, 0}, {mem(&H2080 + 2), mem(&H2080 + 10), mem(&H2080 + 11)})
             Assert.Equal(Ascii("XYZ"), mem.Skip(&H2080 + 15).Take(3))
             Assert.Equal(Ascii("HANAKO"), mem.Skip(&H1070).Take(6))
             Assert.Equal(1, mem(8))
@@ -89,13 +80,7 @@ Public Class RadioTests
                         Service(f)
                         f.btRead.PerformClick()
                         Assert.Empty(messages)
-                        Assert.Equal({"XYZ", "2W"}, {f.dgv(0, 3).Value, f.dgv(1, 3).Value})
-                        Assert.Equal("HANAKO", f.IdGrid(0, 6).Value)
-                        Assert.Equal(1, Setting(f, "ベル機能").SelectedIndex)
-                        Assert.Equal("到着", f.txtSMS1.Text.TrimEnd(ChrW(0)))
-                        Assert.Equal("BYE", f.txtOpen1.Text)
-                        Assert.Equal({4321, 2}, {f.cmbMasterPIN.SelectedIndex, f.cmbMasterPINlimit.SelectedIndex})
-                        Assert.False(f.chkSetmodePIN.Checked)
+                        AssertEnteredValues(f)
                         Assert.True(f.chkScrSp.Checked)
                         Assert.Equal({2, 9, 4, 1}, {f.cmbScrSpType.SelectedIndex, f.cmbScrSpGrp.SelectedIndex, f.cmbScrSpCode.SelectedIndex, f.cmbScrSpVisible.SelectedIndex})
                         Assert.Equal("AB", f.txtScrSpName.Text)
@@ -236,7 +221,7 @@ Public Class RadioTests
     End Sub
 
     <Fact>
-    Sub NoRadioOnThePortEndsReadAndWriteWithError()
+    Sub NoRadioOnThePortEndsReadWriteAndFlashWithError()
         Using radio As New StandIn(silent:=True)
             OnRadio(Sub(f, messages)
                         f.btRead.PerformClick()
@@ -245,7 +230,11 @@ Public Class RadioTests
                         f.WriteALLDataToolStripMenuItem.PerformClick()
                         Assert.Equal({"ERROR", "ERROR"}, messages)
                         Assert.True(f.WriteToolStripMenuItem.Enabled AndAlso f.FileToolStripMenuItem.Enabled)
-                    End Sub)
+                        Service(f).btnOpenMOT.PerformClick()
+                        f.btnFlash.PerformClick()
+                        Assert.Equal({"ERROR", "ERROR", "ERROR"}, messages)
+                        Assert.True(f.btRead.Enabled)
+                    End Sub, MotFile("DR-DPM80"))
         End Using
     End Sub
 

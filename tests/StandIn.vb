@@ -23,7 +23,8 @@ Friend Class StandIn
             File.WriteAllBytes(Path.Combine(Dir, "memory.bin"), mem)
         End If
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Radio.exe")
-        If File.Exists(Port) Then File.Delete(Port)
+        ' A link left by a stopped run goes; a real device is never touched.
+        If File.Exists(Port) AndAlso File.GetAttributes(Port).HasFlag(FileAttributes.ReparsePoint) Then File.Delete(Port)
         Dim program As String = If(silent, "sleep 600", "mono " & exe & " " & Dir)
         socat = Process.Start(New ProcessStartInfo("socat", "PTY,link=" & Port & ",raw,echo=0 EXEC:""" & program & """") With {.UseShellExecute = False})
         Dim deadline As Date = Now.AddSeconds(20)
@@ -46,9 +47,9 @@ Friend Class StandIn
     End Function
 
     Sub Dispose() Implements IDisposable.Dispose
-        If Not socat.HasExited Then socat.Kill()
+        ' SIGTERM, so that socat stops the stand-in and removes its link.
+        Process.Start("kill", socat.Id.ToString()).WaitForExit()
         socat.WaitForExit()
-        If File.Exists(Port) Then File.Delete(Port)
     End Sub
 
 End Class

@@ -77,4 +77,30 @@ Friend Module Ui
         Throw New ArgumentException(title)
     End Function
 
+    ' What a user enters in the form, and the check that a form shows it again after Save and Open,
+    ' or Write and Read.
+    Sub EnterValues(f As Form1)
+        f.dgv(0, 3).Value = "XYZ"
+        f.dgv(1, 3).Value = "2W"
+        f.dgv(5, 3).Value = "05"
+        f.IdGrid(0, 6).Value = "HANAKO"
+        Setting(f, "ベル機能").SelectedIndex = 1
+        f.chkMasterPIN.Checked = True
+        f.cmbMasterPIN.SelectedIndex = 4321
+        f.cmbMasterPINlimit.SelectedIndex = 2
+        f.txtSMS1.Text = "到着"
+        f.txtOpen1.Text = "BYE"
+    End Sub
+
+    Sub AssertEnteredValues(f As Form1)
+        Assert.Equal({"XYZ", "2W", "05"}, {f.dgv(0, 3).Value, f.dgv(1, 3).Value, f.dgv(5, 3).Value})
+        Assert.Equal("HANAKO", f.IdGrid(0, 6).Value)
+        Assert.Equal(1, Setting(f, "ベル機能").SelectedIndex)
+        Assert.True(f.chkMasterPIN.Checked)
+        Assert.Equal({4321, 2}, {f.cmbMasterPIN.SelectedIndex, f.cmbMasterPINlimit.SelectedIndex})
+        Assert.False(f.chkSetmodePIN.Checked)
+        Assert.Equal("到着", f.txtSMS1.Text.TrimEnd(ChrW(0)))
+        Assert.Equal("BYE", f.txtOpen1.Text)
+    End Sub
+
 End Module
