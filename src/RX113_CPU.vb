@@ -123,7 +123,6 @@ Public Class RX113_CPU
         For n As Integer = 0 To frames.Count - 1
             Dim frame As Byte() = frames(n)
             txt.Text = If(frame(0) = AscW("E"c), "Erase ", "Write ") & HexFix(adrs(n), 5)
-            Application.DoEvents()
             If Not SerialIO.SioSendBinData(frame, rx, frame.Length, 4, FRAME_TIMEOUT) Then Return False
             If rx(0) <> AscW("O"c) OrElse rx(1) <> AscW("K"c) OrElse rx(2) <> 13 OrElse rx(3) <> 10 Then Return False
             bar.Value += 1
