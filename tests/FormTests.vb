@@ -5,10 +5,6 @@ Imports DPM60_win
 ' The jobs that need no radio: start, files, grid and settings rules, the Help dialog.
 Public Class FormTests
 
-    ' A channel record: assignment 00, power 1W, skip on, user code 300, code 0, type 2, scrEx 5,
-    ' name "ABC".
-    Private Const CH04 As String = "A50001012C01000002000500000000" & "41424300000000000000000000000000" & "00"
-
     Private Shared Function TempFile(ext As String, ParamArray lines() As String) As String
         Dim p As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ext)
         If lines.Length > 0 Then File.WriteAllLines(p, lines, System.Text.Encoding.GetEncoding("shift_jis"))
@@ -41,7 +37,7 @@ Public Class FormTests
                             "OPENING0:48454C4C4F000000000000000000000000", "SMS0:97B9" & New String("0"c, 124), "END:")
         WithForm(Sub(f)
                      OpenFile(f, file)
-                     Assert.Equal({"ABC", "1W", "300", "オフ", "強化秘話02", "05", "オン"}, Enumerable.Range(0, 7).Select(Function(c) CStr(f.dgv(c, 3).Value)))
+                     AssertCh04(f)
                      Assert.Equal("TARO", f.IdGrid(0, 4).Value)
                      Assert.Equal(1, Setting(f, "ベル機能").SelectedIndex)
                      Assert.True(f.chkMasterPIN.Checked)

@@ -35,13 +35,13 @@ Public Class RadioTests
     <Fact>
     Sub ReadShowsWhatTheRadioHolds()
         Dim memory As New Dictionary(Of Integer, Byte()) From {
-            {&H2080, Bytes("A50001012C01000002000500000000" & "41424300000000000000000000000000" & "00")},
+            {&H2080, Bytes(CH04)},
             {&H1050, Ascii("TARO")}, {&H8, {1}}, {&H400, Ascii("HELLO")}, {&H900, {&H97, &HB9}}}
         Using radio As New StandIn("pinm=12343" & vbLf & "pins=05670", memory)
             OnRadio(Sub(f, messages)
                         f.btRead.PerformClick()
                         Assert.Empty(messages)
-                        Assert.Equal({"ABC", "1W", "300", "オフ", "強化秘話02", "05", "オン"}, Enumerable.Range(0, 7).Select(Function(c) CStr(f.dgv(c, 3).Value)))
+                        AssertCh04(f)
                         Assert.Equal("TARO", f.IdGrid(0, 4).Value)
                         Assert.Equal(1, Setting(f, "ベル機能").SelectedIndex)
                         Assert.Equal("HELLO", f.txtOpen0.Text)

@@ -77,6 +77,14 @@ Friend Module Ui
         Throw New ArgumentException(title)
     End Function
 
+    ' A channel record: assignment 00, power 1W, skip on, user code 300, code 0, type 2, scrEx 5,
+    ' name "ABC"; and the check that grid row 3 (channel 4) shows it.
+    Public Const CH04 As String = "A50001012C01000002000500000000" & "41424300000000000000000000000000" & "00"
+
+    Sub AssertCh04(f As Form1)
+        Assert.Equal({"ABC", "1W", "300", "オフ", "強化秘話02", "05", "オン"}, Enumerable.Range(0, 7).Select(Function(c) CStr(f.dgv(c, 3).Value)))
+    End Sub
+
     ' What a user enters in the form, and the check that a form shows it again after Save and Open,
     ' or Write and Read.
     Sub EnterValues(f As Form1)
