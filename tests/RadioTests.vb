@@ -238,4 +238,33 @@ Public Class RadioTests
         End Using
     End Sub
 
+    <Fact>
+    Sub ThePickedPortIsKeptAndSelectedAtTheNextStart()
+        ' A second link to the stand-in, so that the kept port is not the one that a start picks
+        ' first.
+        Const other As String = "/dev/ttyUSB1"
+        Dim kept As String = DPM60_win.My.MySettings.Default.comm
+        Using radio As New StandIn()
+            If Not File.Exists(other) Then Process.Start("ln", "-s " & StandIn.Port & " " & other).WaitForExit()
+            Try
+                Dim port As String = Nothing
+                WithForm(Sub(f)
+                             port = CStr(f.cmbCom.Items(f.cmbCom.Items.Count - 1))
+                             f.cmbCom.SelectedItem = port
+                             Invoke(f, "OnDeactivate", EventArgs.Empty)
+                             Assert.Equal(port, DPM60_win.My.MySettings.Default.comm)
+                         End Sub)
+                SerialIO.COMM = Nothing
+                WithForm(Sub(f)
+                             Assert.NotEqual(port, f.cmbCom.Items(0))
+                             Assert.Equal(port, f.cmbCom.SelectedItem)
+                             Assert.Equal(port, SerialIO.COMM)
+                         End Sub)
+            Finally
+                If File.GetAttributes(other).HasFlag(FileAttributes.ReparsePoint) Then File.Delete(other)
+                DPM60_win.My.MySettings.Default.comm = kept
+            End Try
+        End Using
+    End Sub
+
 End Class
