@@ -83,8 +83,7 @@ Public Class FormTests
     ' stored (Mono's grid stores the value but never raises CellParsing).
     Private Shared Sub EditCell(f As Form1, column As Integer, row As Integer, value As String)
         f.dgv.CurrentCell = f.dgv(column, row)
-        GetType(DataGridView).GetMethod("OnCellParsing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
-            f.dgv, {New DataGridViewCellParsingEventArgs(row, column, value, GetType(String), f.dgv(column, row).InheritedStyle)})
+        Invoke(f.dgv, "OnCellParsing", New DataGridViewCellParsingEventArgs(row, column, value, GetType(String), f.dgv(column, row).InheritedStyle))
         f.dgv(column, row).Value = value
     End Sub
 

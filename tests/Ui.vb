@@ -26,9 +26,9 @@ Friend Module Ui
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
     End Sub
 
-    ' Calls a handler or helper of the form, as the form itself does.
-    Function Invoke(f As Form1, name As String, ParamArray args() As Object) As Object
-        Return GetType(Form1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, args)
+    ' Calls a handler or helper of the form (or of one of its controls), as the form itself does.
+    Function Invoke(target As Object, name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
     ' Each new form that a job shows while it runs is handed to handler (from a timer on the UI
