@@ -168,11 +168,13 @@ Public Class RadioTests
         Return "S" & type & String.Concat(body.Select(Function(b) b.ToString("X2")))
     End Function
 
+    ' The program bytes of the S1 record in MotFile.
+    Private Shared ReadOnly Program As Byte() = Enumerable.Range(1, 16).Select(Function(i) CByte(i)).ToArray()
+
     Private Shared Function MotFile(modelId As String, Optional badChecksum As Boolean = False) As String
-        Dim program As Byte() = Enumerable.Range(1, 16).Select(Function(i) CByte(i)).ToArray()
         Dim lines As New List(Of String) From {
             SRecord(0, 0, 2, Ascii("test")),
-            SRecord(1, &H8000, 2, program),
+            SRecord(1, &H8000, 2, Program),
             SRecord(2, &HC000, 3, Ascii("PROGRAM")),
             SRecord(2, &H1000, 3, Ascii("OS")),
             SRecord(2, &H12000, 3, Ascii("FONT")),
@@ -188,7 +190,7 @@ Public Class RadioTests
     Sub FirmwareUpdateWritesTheProgramBlockOnly()
         Using radio As New StandIn()
             Dim expected = radio.Firmware()
-            Array.Copy(Enumerable.Range(1, 16).Select(Function(i) CByte(i)).ToArray(), 0, expected, &H8000, 16)
+            Array.Copy(Program, 0, expected, &H8000, Program.Length)
             Array.Copy(Ascii("PROGRAM"), 0, expected, &HC000, 7)
             OnRadio(Sub(f, messages)
                         Service(f).btnOpenMOT.PerformClick()
