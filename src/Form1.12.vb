@@ -299,12 +299,13 @@ writing_fin1:
 
         nTimeOut = 10
 
-        ' The counter runs down from 10 and ends the loop at zero. An empty reply is retried up to
-        ' 10 times, 200 ms apart, with no wait after the last.
+        ' The counter runs down from 10 and ends the loop at zero. An empty reply, or one that is
+        ' neither NG nor a count, is retried up to 10 times, 200 ms apart, with no wait after the
+        ' last.
         While nTimeOut
             strRx = SerialIO.SioSendData("AL~BTPI?", 100)
 
-            If String.IsNullOrEmpty(strRx) Then
+            If String.IsNullOrEmpty(strRx) OrElse (strRx <> "NG" AndAlso Not IsNumeric(strRx)) Then
                 nTimeOut -= 1
                 If nTimeOut Then
                     Thread.Sleep(200)
@@ -319,7 +320,7 @@ writing_fin1:
                 MsgBox("ペアリングされた機器はありません")
                 listPairing.Items.Clear()
                 Exit While
-            ElseIf strRx.Length = 1 Then
+            ElseIf IsNumeric(strRx) Then
                 listPairing.Items.Clear()
                 strItemCnt = strRx
                 For i As Integer = 0 To strItemCnt - 1

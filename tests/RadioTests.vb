@@ -144,6 +144,14 @@ Public Class RadioTests
                         Assert.Empty(f.listPairing.Items)
                     End Sub)
         End Using
+        Using radio As New StandIn(String.Join(vbLf, Enumerable.Range(10, 10).Select(Function(n) "bt=0000000000" & n)), bluetoothOn)
+            OnRadio(Sub(f, messages)
+                        f.rdoModelM61.Checked = True
+                        f.TabControl1.SelectedTab = f.TabBluetooth
+                        f.btReadPairing.PerformClick()
+                        Assert.Equal(10, f.listPairing.Items.Count)
+                    End Sub)
+        End Using
     End Sub
 
     <Fact>
