@@ -238,6 +238,11 @@ Module SerialIO
 CONTINUE_LOOP:
         Loop
 
+        ' A timeout before the whole frame arrived returns False and leaves RxBuff at &HFE.
+        If ReadCount < BuffCount Then
+            Return False
+        End If
+
         'データ設定（エコーバック設定時は一時バッファから）
         If ECHO = True Then
             For DataIndex = 0 To intRxCont - 1
@@ -251,8 +256,6 @@ CONTINUE_LOOP:
             Next
         End If
 
-        ' A timeout still returns True, with the zeros of TempBuff copied; only a failed open
-        ' returns False.
         Return True
 
     End Function

@@ -244,6 +244,9 @@ Public Class RadioTests
                         f.btnFlash.PerformClick()
                         Assert.Equal({"ERROR", "ERROR", "ERROR"}, messages)
                         Assert.True(f.btRead.Enabled)
+                        Dim rx(3) As Byte
+                        Assert.False(SerialIO.SioSendBinData({1, 2}, rx, 2, 4, 200))
+                        Assert.Equal(New Byte() {&HFE, &HFE, &HFE, &HFE}, rx)
                     End Sub, MotFile("DR-DPM80"))
         End Using
     End Sub
