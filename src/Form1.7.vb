@@ -54,9 +54,10 @@ Partial Public Class Form1
                     End If
 
                     optionsCount = cmbSettings(item).Items.Count
-                    ' A value past the end of the list is replaced in strSysAll by the M80 default
-                    ' byte. The replaced byte stays in strSysAll after this call.
-                    If optionsCount <= maxVal - minVal Then
+                    ' A value past the end of the list (after the shift below) is replaced in
+                    ' strSysAll by the M80 default byte. The replaced byte stays in strSysAll after
+                    ' this call.
+                    If optionsCount <= maxVal - minVal - If(rdoModelM80.Checked = False AndAlso maxVal >= 4, 2, 0) Then
                         Mid$(strSysAll, (189) * 2 + 1, 2) = Mid$(strSysAllM80, (189) * 2 + 1, 2)
                         maxVal = CInt("&H" & Mid$(strSysAll, (189) * 2 + 1, 2))
                     End If

@@ -51,6 +51,15 @@ Public Class RadioTests
                         Assert.True(f.btRead.Enabled)
                     End Sub)
         End Using
+        ' On a mobile other than the M80 the highest shortcut value, 10, is shown two places lower.
+        Using radio As New StandIn("model=DR-DPM61", New Dictionary(Of Integer, Byte()) From {{189, {10}}})
+            OnRadio(Sub(f, messages)
+                        f.rdoModelM61.Checked = True
+                        f.btRead.PerformClick()
+                        Assert.Empty(messages)
+                        Assert.Equal(8, Setting(f, "短縮キー動作,短縮動作").SelectedIndex)
+                    End Sub)
+        End Using
     End Sub
 
     <Fact>
