@@ -126,6 +126,8 @@ Partial Public Class Form1
         Dim row As Integer, column As Integer
 
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
+            ' ID 9 rows have no controls (see PutControls).
+            If arSettingItemsList(idx, 0) = 9 Then Continue For
             ' Model M80 takes its layout codes from column 4, and every other model uses column 3.
             If rdoModelM80.Checked = True Then
                 ItemList = arSettingItemsList(idx, 4)
@@ -141,8 +143,8 @@ Partial Public Class Form1
 
             'チェックボックス
             With chkSettings(idx)
-                ' ID 0 items keep the positions from PutControls. Only IDs 1 and up are moved
-                ' here.
+                ' ID 0 items keep the positions from PutControls. Only IDs 1 and up, but for 9,
+                ' are moved here.
                 If arSettingItemsList(idx, 0) >= 1 Then
                     .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * column, 15 + row * SETMODE_CONTROL_LAYOUT_PARAM)
                 End If
