@@ -1,6 +1,68 @@
 Partial Class Form1
     Inherits System.Windows.Forms.Form
 
+    Friend WithEvents txt1 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbCom As System.Windows.Forms.ComboBox
+    Friend WithEvents btRead As System.Windows.Forms.Button
+    Friend WithEvents btWrite As System.Windows.Forms.Button
+    Friend WithEvents ProgressBar As System.Windows.Forms.ProgressBar
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WriteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WriteALLDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabCH As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents bt00 As System.Windows.Forms.Button
+    Friend WithEvents txt2 As System.Windows.Forms.TextBox
+    Friend WithEvents TabBluetooth As System.Windows.Forms.TabPage
+    Friend WithEvents txtOpen3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtOpen2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtOpen1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtOpen0 As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dgv As DPM60_win.DataGridViewPlus
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtSMS3 As System.Windows.Forms.TextBox
+    Friend WithEvents txtSMS2 As System.Windows.Forms.TextBox
+    Friend WithEvents txtSMS1 As System.Windows.Forms.TextBox
+    Friend WithEvents txtSMS0 As System.Windows.Forms.TextBox
+    Friend WithEvents IdGrid As DPM60_win.DataGridViewPlus
+    Friend WithEvents idname As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents chkAllch As System.Windows.Forms.CheckBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents grpModel As System.Windows.Forms.GroupBox
+    Friend WithEvents rdoModelM60 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoModelS70 As System.Windows.Forms.RadioButton
+    Friend WithEvents cmbMasterPINlimit As System.Windows.Forms.ComboBox
+    Friend WithEvents chkSetmodePIN As System.Windows.Forms.CheckBox
+    Friend WithEvents chkMasterPIN As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbMasterPIN As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbSetmodePIN As System.Windows.Forms.ComboBox
+    Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSeparate As System.Windows.Forms.Label
+    Friend WithEvents txtDistributor As System.Windows.Forms.TextBox
+    Friend WithEvents rdoModelBU70D As System.Windows.Forms.RadioButton
+    Friend WithEvents txtDistributor2 As System.Windows.Forms.TextBox
+    Friend WithEvents btChkAll As System.Windows.Forms.Button
+    Friend WithEvents btReadPIN As System.Windows.Forms.Button
+    Friend WithEvents txtReceiptNo As System.Windows.Forms.TextBox
+    Friend WithEvents lblReceiptNo As System.Windows.Forms.Label
+    Friend WithEvents txtVer As System.Windows.Forms.TextBox
+    Friend WithEvents lblVer As System.Windows.Forms.Label
+    Friend WithEvents btSERclear As System.Windows.Forms.Button
+    Friend WithEvents lblSER As System.Windows.Forms.Label
+    Friend WithEvents lblCSM As System.Windows.Forms.Label
+    Friend WithEvents btCSMclear As System.Windows.Forms.Button
+    Friend WithEvents txtSER As System.Windows.Forms.TextBox
     Friend WithEvents CsmTextBox As System.Windows.Forms.TextBox
     Friend WithEvents txtMOT As System.Windows.Forms.TextBox
     Friend WithEvents btnOpenMOT As System.Windows.Forms.Button
