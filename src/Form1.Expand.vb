@@ -164,7 +164,7 @@ Partial Public Class Form1
                 ' The constant is used as a character position, not a byte number, so this reads
                 ' characters 31–32, which is byte 15. The three BT settings share that byte as
                 ' bits &H2, &H4 and &H8.
-                maxVal = CInt("&H" & Mid$(strSysAll, CH_351N_SKY_MIN, 2))
+                maxVal = CInt("&H" & Mid$(strSysAll, 31, 2))
                 If (maxVal And &H2) Then
                     cmbSettings(item).SelectedIndex = 1
                 Else
@@ -173,7 +173,7 @@ Partial Public Class Form1
             End If
             'BTﾌｧﾝｸｼｮﾝｷｰ
             If arSettingItemsList(item, 5) = TITLE_STRING_BT_UD_KEY Then
-                maxVal = CInt("&H" & Mid$(strSysAll, CH_351N_SKY_MIN, 2))
+                maxVal = CInt("&H" & Mid$(strSysAll, 31, 2))
                 If (maxVal And &H4) Then
                     cmbSettings(item).SelectedIndex = 1
                 Else
@@ -182,7 +182,7 @@ Partial Public Class Form1
             End If
             'BTﾉｲｽﾞｷｬﾝｾﾗ
             If arSettingItemsList(item, 5) = TITLE_STRING_BT_NC Then
-                maxVal = CInt("&H" & Mid$(strSysAll, CH_351N_SKY_MIN, 2))
+                maxVal = CInt("&H" & Mid$(strSysAll, 31, 2))
                 If (maxVal And &H8) Then
                     cmbSettings(item).SelectedIndex = 1
                 Else

@@ -104,10 +104,10 @@ Partial Public Class Form1
             Mid(strCh(ch), 3, 2) = "00"
         End If
 
-        ' The channel name goes in as hex from character 31 (the value of CH_351N_SKY_MIN) for 32
+        ' The channel name goes in as hex from character 31 for 32
         ' characters. Mid only overwrites and never lengthens, so strCh(ch) must already hold a
         ' full-length record or the tail is cut short.
-        Mid(strCh(ch), CH_351N_SKY_MIN, 32) = MakeCharacters2hex(dgv.Item(0, ch - 1).Value)
+        Mid(strCh(ch), 31, 32) = MakeCharacters2hex(dgv.Item(0, ch - 1).Value)
         Return strCh(ch)
     End Function
 
@@ -256,12 +256,12 @@ Partial Public Class Form1
                             ExpandCh(CH_NO)
                         End If
                     ElseIf selectedCat = _cat351N Then
-                        If CH_NO <= 35 Then
+                        If CH_NO <= CH_351N_MAX Then
                             strCh(CH_NO) = str(1)
                             ExpandCh(CH_NO)
                         End If
                     ElseIf selectedCat = _cat351E Then
-                        If CH_NO <= 97 Then
+                        If CH_NO <= CH_351E_MAX Then
                             strCh(CH_NO) = str(1)
                             ExpandCh(CH_NO)
                         End If
@@ -502,9 +502,9 @@ Partial Public Class Form1
         ElseIf selectedCat = _cat467E Then
             c = CH_467E_MAX
         ElseIf selectedCat = _cat351N Then
-            c = 35
+            c = CH_351N_MAX
         ElseIf selectedCat = _cat351E Then
-            c = 97
+            c = CH_351E_MAX
         End If
         ' Must use the same per-category channel counts as the load. If no category matches, c
         ' stays 0 and no CH lines are written.

@@ -45,14 +45,14 @@ Partial Public Class Form1
         ElseIf selectedCat = _cat351N Then
             For m = 1 To 6
                 If dgv.CurrentCell.ColumnIndex = m Then
-                    For n = 1 To 35
+                    For n = 1 To CH_351N_MAX
                         dgv(m, n - 1).Value = userCellValue
                     Next n
                 End If
             Next m
             ' In the 351 families this reset always runs after a bulk copy, whatever column was
             ' edited: channels 31 to 35 (rows 30 to 34) get strPow(0) back.
-            For n = CH_351N_SKY_MIN To 35
+            For n = CH_351N_SKY_MIN To CH_351N_SKY_MAX
                 dgv(1, n - 1).Value = strPow(0)
             Next
             ' Row 14 is channel 15; its columns 2 to 5 go back to the first entry of each list.
@@ -64,13 +64,13 @@ Partial Public Class Form1
         ElseIf selectedCat = _cat351E Then
             For m = 1 To 6
                 If dgv.CurrentCell.ColumnIndex = m Then
-                    For n = 1 To 97
+                    For n = 1 To CH_351E_MAX
                         dgv(m, n - 1).Value = userCellValue
                     Next n
                 End If
             Next m
             ' Channels 83 to 97 (rows 82 to 96) get strPow(0) back after the copy.
-            For n = CH_351E_SKY_MIN To 97
+            For n = CH_351E_SKY_MIN To CH_351E_SKY_MAX
                 dgv(1, n - 1).Value = strPow(0)
             Next
             dgv(2, 14).Value = strUC(0)

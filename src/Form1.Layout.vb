@@ -197,15 +197,15 @@ Partial Public Class Form1
             End If
         ElseIf selectedCat = _cat351N Then
             '行数チェック
-            If dgv.RowCount <> 35 Then
+            If dgv.RowCount <> CH_351N_MAX Then
                 dgv.Rows.Clear()
-                For ch = 1 To 35
+                For ch = 1 To CH_351N_MAX
                     dgv.Rows.Add()
                     dgv.Rows(ch - 1).HeaderCell.Value = strChNumber351N(ch - 1)
                     InitChData(ch)
                 Next
                 '351N:31ch以降グレーアウト
-                For ch = CH_351N_SKY_MIN To 35
+                For ch = CH_351N_SKY_MIN To CH_351N_SKY_MAX
                     dgv(1, ch - 1).ReadOnly = True
                     dgv(1, ch - 1).Style.BackColor = Color.Gray
                 Next
@@ -221,15 +221,15 @@ Partial Public Class Form1
             End If
         ElseIf selectedCat = _cat351E Then
             '行数チェック
-            If dgv.RowCount <> 97 Then
+            If dgv.RowCount <> CH_351E_MAX Then
                 dgv.Rows.Clear()
-                For ch = 1 To 97
+                For ch = 1 To CH_351E_MAX
                     dgv.Rows.Add()
                     dgv.Rows(ch - 1).HeaderCell.Value = strChNumber351E(ch - 1)
                     InitChData(ch)
                 Next
                 '351E:83ch以降グレーアウト
-                For ch = CH_351E_SKY_MIN To 97
+                For ch = CH_351E_SKY_MIN To CH_351E_SKY_MAX
                     dgv(1, ch - 1).ReadOnly = True
                     dgv(1, ch - 1).Style.BackColor = Color.Gray
                 Next

@@ -52,7 +52,7 @@ Partial Public Class Form1
         Dim top As Integer
         ' Visible model radios are stacked 22 px apart, and each E variant shares its base model's
         ' row. Hidden BU radios take no row.
-        top = SETMODE_CONTROL_LAYOUT_PARAM
+        top = 40
 
         If rdoModelS71.Visible Then
             rdoModelS71.Top = top
@@ -120,7 +120,7 @@ Partial Public Class Form1
         For i = 1 To 30
             arLcdBusyAlm(i) = i & "秒ごと"
         Next
-        arLcdBusyAlm(CH_351N_SKY_MIN) = "入感時と消感時"
+        arLcdBusyAlm(31) = "入感時と消感時"
 
         arLcdEmgPhaseTime(0) = SCSTR_OFF
         For i = 1 To 60
@@ -395,7 +395,7 @@ Partial Public Class Form1
         cmbSetmodePIN.SelectedIndex = 0
 
         cmbScrSpType.Items.Clear()
-        For i = 16 To CH_351N_SKY_MIN
+        For i = 16 To 31
             cmbScrSpType.Items.Add(Format(i, "00"))
         Next
         cmbScrSpGrp.Items.Clear()

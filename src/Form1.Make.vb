@@ -181,7 +181,7 @@ Partial Public Class Form1
         Next
         strTmp = intTmp.ToString("X2")
         ' Position 31 is byte 15.
-        Mid(strSysAll, CH_351N_SKY_MIN, 2) = strTmp
+        Mid(strSysAll, 31, 2) = strTmp
 
 
         ' When this returns False, bytes 117 to 121 keep whatever strSysAll already held.
@@ -520,11 +520,11 @@ Partial Public Class Form1
                     i = 0
                 End If
             ElseIf selectedCat = _cat351N Then
-                If i > 35 Then
+                If i > CH_351N_MAX Then
                     i = 0
                 End If
             ElseIf selectedCat = _cat351E Then
-                If i > 97 Then
+                If i > CH_351E_MAX Then
                     i = 0
                 End If
             End If
@@ -540,7 +540,7 @@ Partial Public Class Form1
         Dim strHex As String
 
         ' 32 hex digits from position 31 form the 16-byte channel name.
-        strHex = Mid(strCh(ch), CH_351N_SKY_MIN, 32)
+        strHex = Mid(strCh(ch), 31, 32)
         dgv(0, ch - 1).Value = ExpandHex2characters(strHex)
 
     End Sub

@@ -150,7 +150,7 @@ Partial Public Class Form1
         strOpen(0) = Mid(strRx, 1, 32)
         strOpen(1) = Mid(strRx, 33, 32)
         ' Position 65 follows the two 32-character fields before it (33 + 32).
-        strOpen(2) = Mid(strRx, CH_467N_MAX, 32)
+        strOpen(2) = Mid(strRx, 65, 32)
         strOpen(3) = Mid(strRx, 97, 32)
 
         For i As Integer = 0 To 3
@@ -180,9 +180,9 @@ Partial Public Class Form1
         ProgressBar.Value += 2 : ProgressBar.Value -= 1
         For i As Integer = 0 To 31
             strCh(i) = Mid(strRx, 1, 64)
-            ' CH_467N_MAX is 65, so this drops the 64 characters of the channel just taken. Each
+            ' Mid from 65 drops the 64 characters of the channel just taken. Each
             ' 2048-character block holds 32 channels.
-            strRx = Mid(strRx, CH_467N_MAX)
+            strRx = Mid(strRx, 65)
         Next
 
         strRx = SerialIO.SioSendData("AL~F2400L", 2000)
@@ -191,7 +191,7 @@ Partial Public Class Form1
         ProgressBar.Value += 2 : ProgressBar.Value -= 1
         For i As Integer = 32 To 63
             strCh(i) = Mid(strRx, 1, 64)
-            strRx = Mid(strRx, CH_467N_MAX)
+            strRx = Mid(strRx, 65)
         Next
 
         If selectedCat = _cat467N OrElse selectedCat = _cat467E OrElse selectedCat = _cat351E Then
@@ -201,7 +201,7 @@ Partial Public Class Form1
             ProgressBar.Value += 2 : ProgressBar.Value -= 1
             For i As Integer = 64 To 95
                 strCh(i) = Mid(strRx, 1, 64)
-                strRx = Mid(strRx, CH_467N_MAX)
+                strRx = Mid(strRx, 65)
             Next
         End If
 
@@ -213,7 +213,7 @@ Partial Public Class Form1
             ' Only two channels are taken from this block.
             For i As Integer = 96 To 97
                 strCh(i) = Mid(strRx, 1, 64)
-                strRx = Mid(strRx, CH_467N_MAX)
+                strRx = Mid(strRx, 65)
             Next
         End If
 
@@ -223,9 +223,9 @@ Partial Public Class Form1
         ElseIf selectedCat = _cat467E Then
             chNum = CH_467E_MAX
         ElseIf selectedCat = _cat351N Then
-            chNum = 35
+            chNum = CH_351N_MAX
         ElseIf selectedCat = _cat351E Then
-            chNum = 97
+            chNum = CH_351E_MAX
         End If
         For i As Integer = 1 To chNum
             ExpandCh(i)

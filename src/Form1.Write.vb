@@ -138,11 +138,11 @@ Partial Public Class Form1
             ProgressBar.Maximum += CH_467E_MAX + 3
             cntCH = CH_467E_MAX
         ElseIf selectedCat = _cat351N Then
-            ProgressBar.Maximum += 35
-            cntCH = 35
+            ProgressBar.Maximum += CH_351N_MAX
+            cntCH = CH_351N_MAX
         ElseIf selectedCat = _cat351E Then
-            ProgressBar.Maximum += 97
-            cntCH = 97
+            ProgressBar.Maximum += CH_351E_MAX
+            cntCH = CH_351E_MAX
         End If
         ProgressBar.Visible = True
 
