@@ -35,23 +35,23 @@ Partial Public Class Form1
             ' Column 5 holds the row title, and Exit For means only the first
             ' TITLE_STRING_SEPARATE row counts. cmbSettings(i) must belong to row i. SelectedIndex
             ' 1 is per-channel; any other index, including -1, takes the shared branch.
-            If arSettingItemsList(i, 5) = TITLE_STRING_SEPARATE Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SEPARATE Then
                 'ComboからSeparate CHの機能のコンボ状態を知って、機能の有効無効設定
                 If cmbSettings(i).SelectedIndex = 1 Then 'Separate CH
                     ' CH通信設定が 各CHで個別設定の場合
                     For j As Integer = 0 To arSettingItemsList.GetLength(0) - 1
                         ' In per-channel mode the USERCODE, SCR_CODE, SCR_TYPE and TX_POWER rows
                         ' are greyed out, because the per-channel table values apply instead.
-                        If arSettingItemsList(j, 5) = TITLE_STRING_USERCODE Then
+                        If arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_USERCODE Then
                             'ユーザーコード変更
                             cmbSettings(j).Enabled = False
-                        ElseIf arSettingItemsList(j, 5) = TITLE_STRING_SCR_CODE Then
+                        ElseIf arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_SCR_CODE Then
                             '秘話コード変更
                             cmbSettings(j).Enabled = False
-                        ElseIf arSettingItemsList(j, 5) = TITLE_STRING_SCR_TYPE Then
+                        ElseIf arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_SCR_TYPE Then
                             '秘話タイプ変更
                             cmbSettings(j).Enabled = False
-                        ElseIf arSettingItemsList(j, 5) = TITLE_STRING_TX_POWER Then
+                        ElseIf arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_TX_POWER Then
                             '送信出力変更
                             cmbSettings(j).Enabled = False
                         End If
@@ -60,16 +60,16 @@ Partial Public Class Form1
                 Else
                     ' CH通信設定が 全CHで共通設定の場合
                     For j As Integer = 0 To arSettingItemsList.GetLength(0) - 1
-                        If arSettingItemsList(j, 5) = TITLE_STRING_USERCODE Then
+                        If arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_USERCODE Then
                             'ユーザーコード変更
                             cmbSettings(j).Enabled = True
-                        ElseIf arSettingItemsList(j, 5) = TITLE_STRING_SCR_CODE Then
+                        ElseIf arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_SCR_CODE Then
                             '秘話コード変更
                             cmbSettings(j).Enabled = True
-                        ElseIf arSettingItemsList(j, 5) = TITLE_STRING_SCR_TYPE Then
+                        ElseIf arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_SCR_TYPE Then
                             '秘話タイプ変更
                             cmbSettings(j).Enabled = True
-                        ElseIf arSettingItemsList(j, 5) = TITLE_STRING_TX_POWER Then
+                        ElseIf arSettingItemsList(j, DIM_POS_TITLE) = TITLE_STRING_TX_POWER Then
                             '送信出力変更
                             cmbSettings(j).Enabled = True
                         End If
@@ -133,13 +133,13 @@ Partial Public Class Form1
             ' checked. Rows whose column 0 is 9 are never touched. Other categories do nothing.
             If chkSettings(0).Checked Then
                 For i As Integer = 0 To arSettingItemsList.GetLength(0) - 1
-                    If arSettingItemsList(i, 0) <> 9 Then
+                    If arSettingItemsList(i, DIM_POS_PUT_TYPE) <> 9 Then
                         chkSettings(i).Checked = False
                     End If
                 Next
             Else
                 For i As Integer = 0 To arSettingItemsList.GetLength(0) - 1
-                    If arSettingItemsList(i, 0) <> 9 Then
+                    If arSettingItemsList(i, DIM_POS_PUT_TYPE) <> 9 Then
                         chkSettings(i).Checked = True
                     End If
                 Next

@@ -34,7 +34,7 @@ Partial Public Class Form1
         ' by the column 8 loop below, and the later assignment wins.
         For item As Integer = 0 To arSettingItemsList.GetLength(0) - 1
             'ショートカットキー設定値の表示(M80,M46,M88)
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT Then
                 If selectedCab = CAB_HANDY Then
 
                     strMinAll = strMinAllS70
@@ -79,7 +79,7 @@ Partial Public Class Form1
             ' The byte at 149 picks the kind of target. 4 selects index 0. 2 takes the index
             ' straight from byte 49. 3 adds 200 to byte 147, so the list needs at least 200
             ' entries before that group. Other values leave the selection as it was.
-            If arSettingItemsList(item, 5) = TITLE_STRING_IND_TARGET Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_IND_TARGET Then
                 maxVal = CInt("&H" & Mid$(strSysAll, (149) * 2 + 1, 2))
                 If maxVal = &H4 Then
                     cmbSettings(item).SelectedIndex = 0
@@ -94,7 +94,7 @@ Partial Public Class Form1
                 End If
             End If
 
-            If arSettingItemsList(item, 5) = TITLE_STRING_SUB_TARGET Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SUB_TARGET Then
                 maxVal = CInt("&H" & Mid$(strSysAll, (158) * 2 + 1, 2))
                 If maxVal = &H4 Then
                     cmbSettings(item).SelectedIndex = 0
@@ -108,7 +108,7 @@ Partial Public Class Form1
                     cmbSettings(item).SelectedIndex = 200 + maxVal
                 End If
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_EMG_TARGET Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_EMG_TARGET Then
                 maxVal = CInt("&H" & Mid$(strSysAll, (76) * 2 + 1, 2))
                 If maxVal = &H4 Then
                     cmbSettings(item).SelectedIndex = 0
@@ -126,7 +126,7 @@ Partial Public Class Form1
                 End If
             End If
 
-            If arSettingItemsList(item, 5) = TITLE_STRING_USERCODE Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_USERCODE Then
                 ' The two bytes are read low byte first, from characters 9–10 (low) and 11–12
                 ' (high). "34" then "12" gives &H1234 = 4660, which is above 511, so index 0 is
                 ' shown.
@@ -136,7 +136,7 @@ Partial Public Class Form1
                 End If
                 cmbSettings(item).SelectedIndex = maxVal
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SCR_CODE Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SCR_CODE Then
                 ' Same low-byte-first order, from characters 13–16. Values above 32767 fall back
                 ' to index 0.
                 maxVal = CInt("&H" & Mid$(strSys22, (15), 2) & Mid$(strSys22, (13), 2))
@@ -145,7 +145,7 @@ Partial Public Class Form1
                 End If
                 cmbSettings(item).SelectedIndex = maxVal
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_NOW_CH Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_NOW_CH Then
                 ' Values other than "01" and "02" leave the current selection unchanged.
                 If Mid$(strSysAll, (33) * 2 + 1, 2) = "01" Then
                     cmbSettings(item).SelectedItem = "デュアル"
@@ -160,7 +160,7 @@ Partial Public Class Form1
 
 
             'BTマイクｲﾖﾎﾝ
-            If arSettingItemsList(item, 5) = TITLE_STRING_BT_SPK_IN Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_BT_SPK_IN Then
                 ' The constant is used as a character position, not a byte number, so this reads
                 ' characters 31–32, which is byte 15. The three BT settings share that byte as
                 ' bits &H2, &H4 and &H8.
@@ -172,7 +172,7 @@ Partial Public Class Form1
                 End If
             End If
             'BTﾌｧﾝｸｼｮﾝｷｰ
-            If arSettingItemsList(item, 5) = TITLE_STRING_BT_UD_KEY Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_BT_UD_KEY Then
                 maxVal = CInt("&H" & Mid$(strSysAll, 31, 2))
                 If (maxVal And &H4) Then
                     cmbSettings(item).SelectedIndex = 1
@@ -181,7 +181,7 @@ Partial Public Class Form1
                 End If
             End If
             'BTﾉｲｽﾞｷｬﾝｾﾗ
-            If arSettingItemsList(item, 5) = TITLE_STRING_BT_NC Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_BT_NC Then
                 maxVal = CInt("&H" & Mid$(strSysAll, 31, 2))
                 If (maxVal And &H8) Then
                     cmbSettings(item).SelectedIndex = 1
@@ -189,25 +189,25 @@ Partial Public Class Form1
                     cmbSettings(item).SelectedIndex = 0
                 End If
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT_MONI Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_MONI Then
                 ExpandM80shortcut(item, 189)
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT_CH Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_CH Then
                 ExpandM80shortcut(item, 167)
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT_RET Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_RET Then
                 ExpandM80shortcut(item, 168)
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT_FUNC Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_FUNC Then
                 ExpandM80shortcut(item, 169)
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT_UP Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_UP Then
                 ExpandM80shortcut(item, 52)
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT_DN Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_DN Then
                 ExpandM80shortcut(item, 44)
             End If
-            If arSettingItemsList(item, 5) = TITLE_STRING_SHORTCUT_UD Then
+            If arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_UD Then
                 ExpandM80shortcut(item, 162)
             End If
 
@@ -217,8 +217,8 @@ Partial Public Class Form1
         For ix As Integer = 0 To arSettingItemsList.GetLength(0) - 1
             ' Column 8 holds the byte offset for the generic mapping. Values of 999 or more mean
             ' the item has no direct byte.
-            If arSettingItemsList(ix, 8) < 999 Then
-                ExpandSettingsSub(ix, arSettingItemsList(ix, 8))
+            If arSettingItemsList(ix, DIM_POS_SYS_OFFSET) < 999 Then
+                ExpandSettingsSub(ix, arSettingItemsList(ix, DIM_POS_SYS_OFFSET))
 
             End If
         Next
@@ -275,7 +275,7 @@ Partial Public Class Form1
         For item As Integer = 0 To arSettingItemsList.GetLength(0) - 1
             ' Only the first item with this title is set. "01" selects index 1, and any other
             ' value selects index 0.
-            If (arSettingItemsList(item, 5) = TITLE_STRING_DIS_RESET) Then
+            If (arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_DIS_RESET) Then
 
                 If (strDisReset = "01") Then
                     cmbSettings(item).SelectedIndex = 1
@@ -294,7 +294,7 @@ Partial Public Class Form1
         For item As Integer = 0 To arSettingItemsList.GetLength(0) - 1
             ' Only the first item with this title is set. "01" selects index 1, and any other
             ' value selects index 0.
-            If (arSettingItemsList(item, 5) = TITLE_STRING_DIS_SETMODE) Then
+            If (arSettingItemsList(item, DIM_POS_TITLE) = TITLE_STRING_DIS_SETMODE) Then
 
                 If (strDisEntSet = "01") Then
                     cmbSettings(item).SelectedIndex = 1
@@ -326,7 +326,7 @@ Partial Public Class Form1
         If (selectedCat = _cat467N) OrElse (selectedCat = _cat467E) Then
 
             For item = 0 To arSettingItemsList.GetLength(0) - 1
-                itemno = arSettingItemsList(item, 7)
+                itemno = arSettingItemsList(item, DIM_POS_HIDE_NUMBER)
                 If Mid$(strHideSetmode, (itemno) * 2 + 1, 2) = "A5" Then
                     chkSettings(item).Checked = False
                 Else

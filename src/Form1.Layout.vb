@@ -26,7 +26,7 @@ Partial Public Class Form1
         ' slots.
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
             ' BLEデバイス設定（ID=9）は除外
-            If arSettingItemsList(idx, 0) <> 9 Then
+            If arSettingItemsList(idx, DIM_POS_PUT_TYPE) <> 9 Then
                 cmbSettings(idx) = New ComboBox
                 chkSettings(idx) = New CheckBox
                 lblSettings(idx) = New Label
@@ -36,7 +36,7 @@ Partial Public Class Form1
                     .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
                     '＝＝＝2024.9.25 v20240808現在、CSV定義ファイル内の 5-1項 D9[4]E2PROM設定-Item文字列 な項目を使用しても良かったのだが、今後保守メンテナンスし易くする為（今後の再KX分割時に）下記の正規表現でトリム化する事に決定
                     ' 全文字列取得
-                    stLabel = arSettingItemsList(idx, 5)
+                    stLabel = arSettingItemsList(idx, DIM_POS_TITLE)
                     ' 「,」カンマ以降の文字を除く
                     stLabel = Regex.Replace(stLabel, ",.*$", "")
                     '=============================================
@@ -44,12 +44,12 @@ Partial Public Class Form1
                     ' サイズ
                     .Size = New System.Drawing.Size(120, 20)
                     ' 座標値と配置（setmode()関数（ Setmode.vb内 ）にて設定の反映を行なう）
-                    If arSettingItemsList(idx, 0) = 0 Then
+                    If arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 0 Then
                         ' ID 0 items sit in rows of 8 at a 130px pitch (120 width + 10 gap),
                         ' starting at y 330 with 50px per row. For example, idx 9 gives (150,
                         ' 380). The label sits 5px lower and the combobox 20px lower.
                         .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (idx Mod 8), 330 + (idx \ 8) * 50)
-                    ElseIf arSettingItemsList(idx, 0) >= 1 AndAlso arSettingItemsList(idx, 0) <= 3 Then
+                    ElseIf arSettingItemsList(idx, DIM_POS_PUT_TYPE) >= 1 AndAlso arSettingItemsList(idx, DIM_POS_PUT_TYPE) <= 3 Then
                         ' These positions are provisional, because LayoutChange moves every ID of
                         ' 1 or higher. Here counting starts at the sixth entry, so idx 5 lands at
                         ' (20, 15).
@@ -68,7 +68,7 @@ Partial Public Class Form1
                     .Font = New System.Drawing.Font("ＭＳ ゴシック", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
                     '＝＝＝2024.9.25 v20240808現在、CSV定義ファイル内の 5-1項 D9[4]E2PROM設定-Item文字列 な項目を使用しても良かったのだが、今後保守メンテナンスし易くする為（今後の再KX分割時に）下記の正規表現でトリム化する事に決定
                     ' 全文字列取得
-                    stLabel = arSettingItemsList(idx, 5)
+                    stLabel = arSettingItemsList(idx, DIM_POS_TITLE)
                     ' 「,」カンマ以降の文字を除く
                     stLabel = Regex.Replace(stLabel, ",.*$", "")
                     '=============================================
@@ -76,7 +76,7 @@ Partial Public Class Form1
                     ' サイズ
                     .Size = New System.Drawing.Size(120, 20)
                     ' 座標値と配置（setmode()関数（ Setmode.vb内 ）にて設定の反映を行なう）
-                    If arSettingItemsList(idx, 0) = 0 Then
+                    If arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 0 Then
                         .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (idx Mod 8), 335 + (idx \ 8) * 50)
                     Else
                         .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((idx - 5) Mod 8), 15 + ((idx - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM + 5)
@@ -91,7 +91,7 @@ Partial Public Class Form1
                     .Size = New System.Drawing.Size(120, 20)
                     .Text = ""
                     ' 座標値とその他は（ setmode() 関数内にて設定している）
-                    If arSettingItemsList(idx, 0) = 0 Then
+                    If arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 0 Then
                         .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * (idx Mod 8), 350 + (idx \ 8) * 50)
                     Else
                         .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * ((idx - 5) Mod 8), 35 + ((idx - 5) \ 8) * SETMODE_CONTROL_LAYOUT_PARAM)
@@ -105,7 +105,7 @@ Partial Public Class Form1
                 End With
 
                 ' メイン画面にコントロールを追加　チェックボックス＋ラベル
-                If arSettingItemsList(idx, 0) = 0 Then
+                If arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 0 Then
                     ' Controls added earlier are drawn on top. The checkbox and label overlap, so
                     ' the order here decides which one covers the other.
                     TabCH.Controls.Add(cmbSettings(idx))
@@ -127,12 +127,12 @@ Partial Public Class Form1
 
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
             ' ID 9 rows have no controls (see PutControls).
-            If arSettingItemsList(idx, 0) = 9 Then Continue For
+            If arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 9 Then Continue For
             ' Model M80 takes its layout codes from column 4, and every other model uses column 3.
             If rdoModelM80.Checked = True Then
-                ItemList = arSettingItemsList(idx, 4)
+                ItemList = arSettingItemsList(idx, DIM_POS_PUT_POS_M80)
             Else
-                ItemList = arSettingItemsList(idx, 3)
+                ItemList = arSettingItemsList(idx, DIM_POS_PUT_POS_GEN)
             End If
 
             ' The code is two hex digits: the first is the row and the second is the column. For
@@ -145,19 +145,19 @@ Partial Public Class Form1
             With chkSettings(idx)
                 ' ID 0 items keep the positions from PutControls. Only IDs 1 and up, but for 9,
                 ' are moved here.
-                If arSettingItemsList(idx, 0) >= 1 Then
+                If arSettingItemsList(idx, DIM_POS_PUT_TYPE) >= 1 Then
                     .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * column, 15 + row * SETMODE_CONTROL_LAYOUT_PARAM)
                 End If
             End With
             'ラベル
             With lblSettings(idx)
-                If arSettingItemsList(idx, 0) >= 1 Then
+                If arSettingItemsList(idx, DIM_POS_PUT_TYPE) >= 1 Then
                     .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * column, 15 + row * SETMODE_CONTROL_LAYOUT_PARAM + 5)
                 End If
             End With
             'コンボボックス
             With cmbSettings(idx)
-                If arSettingItemsList(idx, 0) >= 1 Then
+                If arSettingItemsList(idx, DIM_POS_PUT_TYPE) >= 1 Then
                     .Location = New System.Drawing.Point(20 + (.Size.Width + 10) * column, 35 + row * SETMODE_CONTROL_LAYOUT_PARAM)
                 End If
             End With
@@ -251,7 +251,7 @@ Partial Public Class Form1
         '１行目：setmode1（表示スタート位置0,15 ではない、左社操作ボタン＋終了ボタンの１行分の高さは受信待受( 20px + 20px + 2*5px )）
         '２行目：setmode2（表示スタート位置0,50)
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(idx, 0) = 0 OrElse arSettingItemsList(idx, 0) = 1 Then
+            If arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 0 OrElse arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 1 Then
                 ' チェックボックス
                 If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
                     chkSettings(idx).Visible = True
@@ -260,10 +260,10 @@ Partial Public Class Form1
                     chkSettings(idx).Visible = False
                     lblSettings(idx).Visible = True
                 End If
-            ElseIf arSettingItemsList(idx, 0) = 2 Then
+            ElseIf arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 2 Then
                 chkSettings(idx).Visible = False
                 lblSettings(idx).Visible = True
-            ElseIf arSettingItemsList(idx, 0) = 3 OrElse arSettingItemsList(idx, 0) = 4 Then
+            ElseIf arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 3 OrElse arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 4 Then
                 ' 拠点ファンクション（3）
                 cmbSettings(idx).Visible = False
                 ' ID 3 and 4 comboboxes are hidden and flagged unused. Only the 467 categories
@@ -282,7 +282,7 @@ Partial Public Class Form1
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
             ' This compares the whole column 5 text, not the comma-trimmed label shown on screen.
             ' A title with a comma suffix would never match.
-            If arSettingItemsList(idx, 5) = TITLE_STRING_TX_CH Then
+            If arSettingItemsList(idx, DIM_POS_TITLE) = TITLE_STRING_TX_CH Then
                 ' The distributor check needs an exact text match. Because this loop runs after
                 ' the ID loop above, its visibility and Tag settings win.
                 If txtDistributor.Text = "東亜株式会社" Then
@@ -325,7 +325,7 @@ Partial Public Class Form1
         Call GetSelectedModelType()
 
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(idx, 0) < 3 Then
+            If arSettingItemsList(idx, DIM_POS_PUT_TYPE) < 3 Then
                 ' BeginUpdate and EndUpdate both use the same condition (ID below 3), so every
                 ' call stays paired. Change both together.
                 cmbSettings(idx).BeginUpdate()
@@ -337,10 +337,10 @@ Partial Public Class Form1
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
             ' Only rows with column 1 equal to 0 get list items. Column 6 must hold an array for
             ' AddRange.
-            If arSettingItemsList(idx, 1) = 0 Then
-                If arSettingItemsList(idx, 0) < 3 Then
+            If arSettingItemsList(idx, DIM_POS_HANDY_MOBILE_DIF) = 0 Then
+                If arSettingItemsList(idx, DIM_POS_PUT_TYPE) < 3 Then
                     ' 列6のItemリストをコンボボックスに追加
-                    cmbSettings(idx).Items.AddRange(arSettingItemsList(idx, 6))
+                    cmbSettings(idx).Items.AddRange(arSettingItemsList(idx, DIM_POS_ITEM_LIST))
                 Else
                     'LCDオフ〜白・黒 反転表示にする（setmode関数内で設定）
                 End If
@@ -350,7 +350,7 @@ Partial Public Class Form1
         '拠点ファンクション
         cmbBousaiFunc.Items.AddRange(arLcdOffOn)
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(idx, 0) < 3 Then
+            If arSettingItemsList(idx, DIM_POS_PUT_TYPE) < 3 Then
                 cmbSettings(idx).EndUpdate()
             End If
         Next

@@ -27,7 +27,7 @@ Partial Public Class Form1
         Dim intTmp As Integer
 
         For i = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT Then
                 If selectedCab = CAB_HANDY Then
                     ' Later MakeSettingsSub and MakeSysSub calls in this run read their minimums
                     ' from whichever table is chosen here, so this assignment must come before the
@@ -51,7 +51,7 @@ Partial Public Class Form1
             ' The mode byte is at position 299 (byte 149). Index 0 gives "04". Indexes 1 to 200
             ' give "02" with the index at byte 49. Higher indexes give "03" with index-200 at byte
             ' 147, so index 205 writes "05".
-            If arSettingItemsList(i, 5) = TITLE_STRING_IND_TARGET Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_IND_TARGET Then
                 If cmbSettings(i).SelectedIndex = 0 Then
                     Mid(strSysAll, 299, 2) = "04"
                 ElseIf cmbSettings(i).SelectedIndex <= 200 Then
@@ -66,7 +66,7 @@ Partial Public Class Form1
                 End If
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SUB_TARGET Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SUB_TARGET Then
                 If cmbSettings(i).SelectedIndex = 0 Then
                     Mid(strSysAll, 317, 2) = "04"
                 ElseIf cmbSettings(i).SelectedIndex <= 200 Then
@@ -83,7 +83,7 @@ Partial Public Class Form1
 
             ' Unlike the other targets, only 201 to 210 give "03". Anything above 210 gives "01"
             ' and writes no number.
-            If arSettingItemsList(i, 5) = TITLE_STRING_EMG_TARGET Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_EMG_TARGET Then
                 If cmbSettings(i).SelectedIndex = 0 Then
                     Mid(strSysAll, 153, 2) = "04"
                 ElseIf cmbSettings(i).SelectedIndex <= 200 Then
@@ -101,39 +101,39 @@ Partial Public Class Form1
             End If
 
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_USERCODE Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_USERCODE Then
                 MakeSettingsSub22(i, 2)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SCR_CODE Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SCR_CODE Then
                 MakeSettingsSub22(i, 3)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT_MONI Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_MONI Then
                 MakeM80shortcut(i, 189)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT_CH Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_CH Then
                 MakeM80shortcut(i, 167)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT_RET Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_RET Then
                 MakeM80shortcut(i, 168)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT_FUNC Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_FUNC Then
                 MakeM80shortcut(i, 169)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT_UP Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_UP Then
                 MakeM80shortcut(i, 52)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT_DN Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_DN Then
                 MakeM80shortcut(i, 44)
             End If
 
-            If arSettingItemsList(i, 5) = TITLE_STRING_SHORTCUT_UD Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_SHORTCUT_UD Then
                 MakeM80shortcut(i, 162)
             End If
         Next
@@ -142,15 +142,15 @@ Partial Public Class Form1
         ' combos tagged True are written. This pass runs after the first loop, so it overwrites
         ' any byte both passes touch.
         For i = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(i, 8) < 999 Then
+            If arSettingItemsList(i, DIM_POS_SYS_OFFSET) < 999 Then
                 If cmbSettings(i).Tag = True Then
-                    MakeSettingsSub(i, arSettingItemsList(i, 8))
+                    MakeSettingsSub(i, arSettingItemsList(i, DIM_POS_SYS_OFFSET))
                 End If
             End If
         Next
 
         For i = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(i, 5) = TITLE_STRING_NOW_CH Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_NOW_CH Then
                 ' The two named items give mode "01" or "02" and leave byte 9 as it was. Any other
                 ' item is an ordinary channel and gets mode "00" plus the index at byte 9.
                 If cmbSettings(i).SelectedItem = "デュアル" Then
@@ -169,13 +169,13 @@ Partial Public Class Form1
         ' The flags are rebuilt from zero on every call, so the old byte is replaced whole and bit
         ' 0 is always clear. For example, speaker plus noise canceller gives 2+8 = "0A".
         For i = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(i, 5) = TITLE_STRING_BT_SPK_IN Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_BT_SPK_IN Then
                 If cmbSettings(i).SelectedIndex = 1 Then intTmp += 2
             End If
-            If arSettingItemsList(i, 5) = TITLE_STRING_BT_UD_KEY Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_BT_UD_KEY Then
                 If cmbSettings(i).SelectedIndex = 1 Then intTmp += 4
             End If
-            If arSettingItemsList(i, 5) = TITLE_STRING_BT_NC Then
+            If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_BT_NC Then
                 If cmbSettings(i).SelectedIndex = 1 Then intTmp += 8
             End If
         Next
@@ -242,7 +242,7 @@ Partial Public Class Form1
             Dim intNum As Integer
             For i = 0 To arSettingItemsList.GetLength(0) - 1
                 If chkSettings(i).Checked = False Then
-                    intNum = arSettingItemsList(i, 7)
+                    intNum = arSettingItemsList(i, DIM_POS_HIDE_NUMBER)
                     Mid(strHideSetmode, intNum * 2 + 1, 2) = "A5"
                 End If
             Next
@@ -258,7 +258,7 @@ Partial Public Class Form1
         If selectedCat <> CAT_UNKNOWN Then
             Dim i As Integer
             For i = 0 To arSettingItemsList.GetLength(0) - 1
-                If arSettingItemsList(i, 5) = TITLE_STRING_DIS_RESET Then
+                If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_DIS_RESET Then
                     If cmbSettings(i).SelectedIndex = 0 Then
                         strDisReset = "00"
                     Else
@@ -277,7 +277,7 @@ Partial Public Class Form1
         If selectedCat <> CAT_UNKNOWN Then
             Dim i As Integer
             For i = 0 To arSettingItemsList.GetLength(0) - 1
-                If arSettingItemsList(i, 5) = TITLE_STRING_DIS_SETMODE Then
+                If arSettingItemsList(i, DIM_POS_TITLE) = TITLE_STRING_DIS_SETMODE Then
                     ' Only the first matching row counts. Index 0 gives "00", and any other index
                     ' gives "01".
                     If cmbSettings(i).SelectedIndex = 0 Then

@@ -49,12 +49,12 @@ Partial Public Class Form1
             ' Codes 1 to 4 are reset to shown first, so a model switch can bring back items a
             ' previous model hid. A Tag of True marks the combo as in use. The bit filter below
             ' sets it to False.
-            If arSettingItemsList(i, 0) >= 1 AndAlso arSettingItemsList(i, 0) <= 4 Then
+            If arSettingItemsList(i, DIM_POS_PUT_TYPE) >= 1 AndAlso arSettingItemsList(i, DIM_POS_PUT_TYPE) <= 4 Then
                 cmbSettings(i).Visible = True
                 cmbSettings(i).Tag = True
                 ' Code 2 rows always hide the checkbox. Other rows hide the label in the 467
                 ' categories and leave the checkbox as it is. Elsewhere they hide the checkbox.
-                If arSettingItemsList(i, 0) = 2 Then    'ショートカットキー用（Settings項目ではない⇒インデックス用数値があるため以降の処理を行う）
+                If arSettingItemsList(i, DIM_POS_PUT_TYPE) = 2 Then    'ショートカットキー用（Settings項目ではない⇒インデックス用数値があるため以降の処理を行う）
                     chkSettings(i).Visible = False      ' →カバーインデックス数値がラベルやコンボの中に表示されてしまうため
                 ElseIf selectedCat = _cat467N OrElse selectedCat = _cat467E Then
                     'Settings項目のCHｘラベル非表示
@@ -120,7 +120,7 @@ Partial Public Class Form1
             ' Column 5 holds "handy label,mobile label". Handy units keep the text before the
             ' first comma and others keep the text after the last comma, so "A,B" gives "A" or
             ' "B". Text with no comma leaves the labels as RefreshControls set them.
-            strChanges = arSettingItemsList(i, 5)
+            strChanges = arSettingItemsList(i, DIM_POS_TITLE)
             If Regex.IsMatch(strChanges, ",") Then
                 If selectedCab = CAB_HANDY Then
                     lblSettings(i).Text = Regex.Replace(strChanges, ",.*$", "")
@@ -132,13 +132,13 @@ Partial Public Class Form1
             End If
 
             ' Rows coded 9 skip all model bits and keep whatever visibility they already have.
-            If arSettingItemsList(i, 0) <> 9 Then   'Stub位置のCh数限定設定は除く
+            If arSettingItemsList(i, DIM_POS_PUT_TYPE) <> 9 Then   'Stub位置のCh数限定設定は除く
                 ' Column 2 is a hex string of bits read by Val("&H" & ...), so an empty string
                 ' gives 0 and the item shows on every model. Each set bit hides the item unless
                 ' its own model test passes. Hiding is never undone in this loop, so the item
                 ' shows only when every set bit's test passes. For example, "5" = 1 + 4 shows only
                 ' for CAB_MOBILE in _cat467N or _cat467E.
-                strWork8bit = arSettingItemsList(i, 2)   '表示対象機種をBit.Field化したものを取得
+                strWork8bit = arSettingItemsList(i, DIM_POS_ENABLED)   '表示対象機種をBit.Field化したものを取得
 
                 ' Bit 1 hides the item whenever the unit is not CAB_MOBILE, whatever the existing
                 ' comment says.
@@ -279,7 +279,7 @@ Partial Public Class Form1
         For i = 0 To arSettingItemsList.GetLength(0) - 1
             ' Combos of rows with column 1 = 1 are emptied here and refilled further down from
             ' column 6.
-            If arSettingItemsList(i, 1) = 1 Then
+            If arSettingItemsList(i, DIM_POS_HANDY_MOBILE_DIF) = 1 Then
                 cmbSettings(i).Items.Clear()
             End If
         Next
@@ -459,14 +459,14 @@ Partial Public Class Form1
         ' Runs after the shared lists and channel names above are refilled, so it fills the
         ' cleared combos with this model's entries.
         For i = 0 To arSettingItemsList.GetLength(0) - 1
-            If arSettingItemsList(i, 1) = 1 Then
+            If arSettingItemsList(i, DIM_POS_HANDY_MOBILE_DIF) = 1 Then
                 ' Reads at most 101 entries (0 to 100). A column 6 list that is shorter and has no
                 ' "" goes out of range here. A longer list with no "" is cut off at 101.
                 For j = 0 To 100
-                    If arSettingItemsList(i, 6)(j) = "" Then
+                    If arSettingItemsList(i, DIM_POS_ITEM_LIST)(j) = "" Then
                         Exit For
                     End If
-                    cmbSettings(i).Items.Add(arSettingItemsList(i, 6)(j))
+                    cmbSettings(i).Items.Add(arSettingItemsList(i, DIM_POS_ITEM_LIST)(j))
                 Next
             End If
         Next
