@@ -178,7 +178,6 @@ Partial Public Class Form1
         Dim str() As String
         Dim idx As Integer
         Dim CH_NO As Integer
-        Dim strSer As String
         Dim filePath As String
         Dim enc As Encoding = Encoding.GetEncoding("shift_jis")
 

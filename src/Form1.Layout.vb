@@ -319,8 +319,6 @@ Partial Public Class Form1
     Private Sub InitSetmodeCombobox()
         Dim idx As Integer
         Dim ch As Integer
-        Dim Item As Integer
-        Dim row As DataRow
 
         Call GetSelectedModelType()
 

@@ -39,9 +39,6 @@ Partial Public Class Form1
             TabControl1.SuspendLayout()
         End If
 
-        Dim blModeAsignAppear As Boolean
-        Dim blDistributorTmicom As Boolean
-        Dim strWork As String
         Dim iInd As Integer
 
         'モデルスイッチ（cmSt? and chMt? and chShort? and labelst? and labelmt?）を一旦全部表示にする
@@ -112,7 +109,6 @@ Partial Public Class Form1
         '名称変更処理
         RefreshControls()
 
-        Dim cih As Integer
         Dim strChanges As String
 
         'モデルによる項目名称（文字列）変更、および対象機種に表示されない設定項目を非表示にする

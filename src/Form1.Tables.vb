@@ -1,5 +1,4 @@
 Imports System.Windows.Forms
-Imports DPM60_win.ClsMain.Format
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form

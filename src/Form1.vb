@@ -1,7 +1,5 @@
 Imports System.IO.Ports
 
-Imports DPM60_win.Common
-
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
