@@ -1,10 +1,4 @@
-Imports System.IO
 Imports System.Threading
-Imports System.Security.Cryptography
-Imports System.Reflection
-Imports System.Data.SqlTypes
-Imports System.CodeDom
-Imports System.ComponentModel
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

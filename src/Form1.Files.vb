@@ -3,7 +3,6 @@ Option Explicit On
 Imports System.Text.RegularExpressions
 Imports System.IO
 Imports System.Text
-Imports System.ComponentModel
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form

@@ -1,7 +1,3 @@
-Imports System.IO.Ports
-Imports System.Media
-Imports System.Windows.Forms.DataGridViewCellValidatingEventArgs
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

@@ -1,5 +1,3 @@
-Imports System.ComponentModel
-Imports System.IO.Ports
 Imports System.Text.RegularExpressions
 
 Partial Public Class Form1

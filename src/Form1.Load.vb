@@ -1,5 +1,3 @@
-Imports System.Windows
-Imports System.Windows.Forms
 Imports System.Text.RegularExpressions
 
 Partial Public Class Form1

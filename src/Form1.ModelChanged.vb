@@ -1,5 +1,4 @@
 Imports System.Text.RegularExpressions
-Imports System.Runtime.InteropServices
 
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
