@@ -122,7 +122,7 @@ Partial Public Class Form1
     Private Sub btChkAll_Click(sender As Object, e As EventArgs) Handles btChkAll.Click
         GetSelectedModelType()
         ' Check all
-        If (selectedCat = _cat467N) OrElse (selectedCat = _cat467E) Then
+        If (selectedCat = CAT_467N) OrElse (selectedCat = CAT_467E) Then
             ' Row 0 is the toggle: if it is checked, all rows are unchecked, otherwise all are
             ' checked. Rows whose column 0 is 9 are never touched. Other categories do nothing.
             If chkSettings(0).Checked Then
@@ -143,7 +143,7 @@ Partial Public Class Form1
 
 
     Private Sub btCSMclear_Click(sender As Object, e As EventArgs) Handles btCSMclear.Click
-        CsmTextBox.Text = ""
+        txtCSM.Text = ""
     End Sub
 
     Private Sub btSERclear_Click(sender As Object, e As EventArgs) Handles btSERclear.Click
@@ -371,18 +371,18 @@ writing_fin1:
         ' Both start as unknown, so with no model checked they stay unknown.
         selectedCat = CAT_UNKNOWN
         selectedCab = CAB_UNKNOWN
-        ' BU*D maps to _cat467N and BU*DE to _cat467E. S70/S71/M60/M61 map to _cat351N.
-        ' S70E/S71E/S72/M60E/M61E/M62/M80 map to _cat351E. S and BU7x are handy; M and BU6x are
+        ' BU*D maps to CAT_467N and BU*DE to CAT_467E. S70/S71/M60/M61 map to CAT_351N.
+        ' S70E/S71E/S72/M60E/M61E/M62/M80 map to CAT_351E. S and BU7x are handy; M and BU6x are
         ' mobile.
         If rdoModelBU70D.Checked OrElse rdoModelBU71D.Checked OrElse rdoModelBU60D.Checked OrElse rdoModelBU61D.Checked Then
-            selectedCat = _cat467N
+            selectedCat = CAT_467N
         ElseIf rdoModelBU70DE.Checked OrElse rdoModelBU71DE.Checked OrElse rdoModelBU60DE.Checked OrElse rdoModelBU61DE.Checked Then
-            selectedCat = _cat467E
+            selectedCat = CAT_467E
         ElseIf rdoModelS70.Checked OrElse rdoModelS71.Checked OrElse rdoModelM60.Checked OrElse rdoModelM61.Checked Then
-            selectedCat = _cat351N
+            selectedCat = CAT_351N
         ElseIf rdoModelS70E.Checked OrElse rdoModelS71E.Checked OrElse rdoModelS72.Checked OrElse rdoModelM60E.Checked OrElse
             rdoModelM61E.Checked OrElse rdoModelM62.Checked OrElse rdoModelM80.Checked Then
-            selectedCat = _cat351E
+            selectedCat = CAT_351E
         End If
 
         If rdoModelS70.Checked OrElse rdoModelS71.Checked OrElse rdoModelS72.Checked OrElse rdoModelS70E.Checked OrElse rdoModelS71E.Checked Then

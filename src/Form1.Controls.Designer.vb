@@ -63,7 +63,7 @@ Partial Class Form1
     Friend WithEvents lblCSM As System.Windows.Forms.Label
     Friend WithEvents btCSMclear As System.Windows.Forms.Button
     Friend WithEvents txtSER As System.Windows.Forms.TextBox
-    Friend WithEvents CsmTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents txtCSM As System.Windows.Forms.TextBox
     Friend WithEvents txtMOT As System.Windows.Forms.TextBox
     Friend WithEvents btnOpenMOT As System.Windows.Forms.Button
     Friend WithEvents btnFlash As System.Windows.Forms.Button

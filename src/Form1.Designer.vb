@@ -128,7 +128,7 @@ Partial Class Form1
         Me.lblCSM = New System.Windows.Forms.Label()
         Me.btCSMclear = New System.Windows.Forms.Button()
         Me.txtSER = New System.Windows.Forms.TextBox()
-        Me.CsmTextBox = New System.Windows.Forms.TextBox()
+        Me.txtCSM = New System.Windows.Forms.TextBox()
         Me.btnOpenMOT = New System.Windows.Forms.Button()
         Me.btnFlash = New System.Windows.Forms.Button()
         Me.txtFlash = New System.Windows.Forms.TextBox()
@@ -1306,13 +1306,13 @@ Partial Class Form1
         Me.txtSER.Size = New System.Drawing.Size(108, 26)
         Me.txtSER.TabIndex = 79
         '
-        'CsmTextBox
+        'txtCSM
         '
-        Me.CsmTextBox.Font = New System.Drawing.Font("MS UI Gothic", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.CsmTextBox.Location = New System.Drawing.Point(680, 1)
-        Me.CsmTextBox.Name = "txtCSM"
-        Me.CsmTextBox.Size = New System.Drawing.Size(110, 26)
-        Me.CsmTextBox.TabIndex = 78
+        Me.txtCSM.Font = New System.Drawing.Font("MS UI Gothic", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.txtCSM.Location = New System.Drawing.Point(680, 1)
+        Me.txtCSM.Name = "txtCSM"
+        Me.txtCSM.Size = New System.Drawing.Size(110, 26)
+        Me.txtCSM.TabIndex = 78
         '
         'btnOpenMOT
         '
@@ -1401,7 +1401,7 @@ Partial Class Form1
         Me.Controls.Add(Me.lblCSM)
         Me.Controls.Add(Me.btCSMclear)
         Me.Controls.Add(Me.txtSER)
-        Me.Controls.Add(Me.CsmTextBox)
+        Me.Controls.Add(Me.txtCSM)
         Me.Controls.Add(Me.btReadPIN)
         Me.Controls.Add(Me.btChkAll)
         Me.Controls.Add(Me.txtDistributor2)

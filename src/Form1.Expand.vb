@@ -323,7 +323,7 @@ Partial Public Class Form1
         GetSelectedModelType()
         ' Only the 467N and 467E categories have this data. Column 7 gives each item's byte in
         ' strHideSetmode, and "A5" there clears the check box.
-        If (selectedCat = _cat467N) OrElse (selectedCat = _cat467E) Then
+        If (selectedCat = CAT_467N) OrElse (selectedCat = CAT_467E) Then
 
             For item = 0 To arSettingItemsList.GetLength(0) - 1
                 itemno = arSettingItemsList(item, DIM_POS_HIDE_NUMBER)

@@ -72,7 +72,7 @@ Partial Public Class Form1
             End If
         Next
 
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             For idx = 0 To arChAssignN.Length - 1
                 If dgv.Item(7, ch - 1).Value = arChAssignN(idx) Then
                     ' The last entry of the assignment table is written as "A5" rather than its
@@ -86,7 +86,7 @@ Partial Public Class Form1
                     Exit For
                 End If
             Next
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             For idx = 0 To arChAssignE.Length - 1
                 If dgv.Item(7, ch - 1).Value = arChAssignE(idx) Then
                     If idx = arChAssignE.Length - 1 Then
@@ -243,22 +243,22 @@ Partial Public Class Form1
 
                     ' Channels above the category's count are skipped. The counts (65, 75, 35, 97)
                     ' must stay equal to the ones used when saving.
-                    If selectedCat = _cat467N Then
+                    If selectedCat = CAT_467N Then
                         If CH_NO <= CH_467N_MAX Then
                             strCh(CH_NO) = str(1)
                             ExpandCh(CH_NO)
                         End If
-                    ElseIf selectedCat = _cat467E Then
+                    ElseIf selectedCat = CAT_467E Then
                         If CH_NO <= CH_467E_MAX Then
                             strCh(CH_NO) = str(1)
                             ExpandCh(CH_NO)
                         End If
-                    ElseIf selectedCat = _cat351N Then
+                    ElseIf selectedCat = CAT_351N Then
                         If CH_NO <= CH_351N_MAX Then
                             strCh(CH_NO) = str(1)
                             ExpandCh(CH_NO)
                         End If
-                    ElseIf selectedCat = _cat351E Then
+                    ElseIf selectedCat = CAT_351E Then
                         If CH_NO <= CH_351E_MAX Then
                             strCh(CH_NO) = str(1)
                             ExpandCh(CH_NO)
@@ -358,7 +358,7 @@ Partial Public Class Form1
                         End If
                     End If
                 ElseIf Regex.IsMatch(str(0), "^CSM$") Then
-                    CsmTextBox.Text = str(1)
+                    txtCSM.Text = str(1)
                 ElseIf Regex.IsMatch(str(0), "^SER$") Then
                     txtSER.Text = str(1)
                 ElseIf Regex.IsMatch(str(0), "^VER$") Then
@@ -495,13 +495,13 @@ Partial Public Class Form1
             File.AppendAllText(iniPath, "SMS" & idx & ":" & MakeSMS(idx) & vbCrLf, enc)
         Next
         Dim c As Integer
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             c = CH_467N_MAX
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             c = CH_467E_MAX
-        ElseIf selectedCat = _cat351N Then
+        ElseIf selectedCat = CAT_351N Then
             c = CH_351N_MAX
-        ElseIf selectedCat = _cat351E Then
+        ElseIf selectedCat = CAT_351E Then
             c = CH_351E_MAX
         End If
         ' Must use the same per-category channel counts as the load. If no category matches, c
@@ -549,8 +549,8 @@ Partial Public Class Form1
         End If
         ' Device detail fields are written only when their text box is shown for the model. The
         ' load sets them regardless of visibility.
-        If CsmTextBox.Visible Then
-            File.AppendAllText(iniPath, "CSM:" & CsmTextBox.Text & vbCrLf, enc)
+        If txtCSM.Visible Then
+            File.AppendAllText(iniPath, "CSM:" & txtCSM.Text & vbCrLf, enc)
         End If
         If txtSER.Visible Then
             File.AppendAllText(iniPath, "SER:" & txtSER.Text & vbCrLf, enc)

@@ -2,7 +2,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub GridCellEnter1(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.CellEnter
+    Private Sub dgv_CellEnter(sender As Object, e As DataGridViewCellEventArgs) Handles dgv.CellEnter
         ' Not over a chain of "<>" tests is true when the column is any of the six combo columns;
         ' with chAssign, entering such a cell sends F4 so its dropdown opens at once.
         If Not (sender.Columns(e.ColumnIndex).Name <> "pow" And sender.Columns(e.ColumnIndex).Name <> "uc" And sender.Columns(e.ColumnIndex).Name <> "scrCode" And sender.Columns(e.ColumnIndex).Name <> "scrType" And sender.Columns(e.ColumnIndex).Name <> "scrEx" And sender.Columns(e.ColumnIndex).Name <> "skip") Or sender.Columns(e.ColumnIndex).Name = "chAssign" Then
@@ -22,7 +22,7 @@ Partial Public Class Form1
 
         GetSelectedModelType()
 
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             For m = 1 To 7
                 If dgv.CurrentCell.ColumnIndex = m Then
                     For n = 1 To CH_467N_MAX
@@ -30,7 +30,7 @@ Partial Public Class Form1
                     Next n
                 End If
             Next m
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             For m = 1 To 7
                 If dgv.CurrentCell.ColumnIndex = m Then
                     For n = 1 To CH_467E_MAX
@@ -38,7 +38,7 @@ Partial Public Class Form1
                     Next n
                 End If
             Next m
-        ElseIf selectedCat = _cat351N Then
+        ElseIf selectedCat = CAT_351N Then
             For m = 1 To 6
                 If dgv.CurrentCell.ColumnIndex = m Then
                     For n = 1 To CH_351N_MAX
@@ -57,7 +57,7 @@ Partial Public Class Form1
             dgv(4, 14).Value = strScrType(0)
             dgv(5, 14).Value = strScrEx(0)
 
-        ElseIf selectedCat = _cat351E Then
+        ElseIf selectedCat = CAT_351E Then
             For m = 1 To 6
                 If dgv.CurrentCell.ColumnIndex = m Then
                     For n = 1 To CH_351E_MAX
@@ -94,7 +94,7 @@ Partial Public Class Form1
     End Sub
 
     ' ComboBox Dropdown Enabled
-    Private Sub DataGridView1_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv.EditingControlShowing
+    Private Sub dgv_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgv.EditingControlShowing
         Dim comboEdit As DataGridViewComboBoxEditingControl = TryCast(e.Control, DataGridViewComboBoxEditingControl)
         If comboEdit IsNot Nothing Then
             ' The editing control is reused between cells, so the handler is removed before being
@@ -119,7 +119,7 @@ Partial Public Class Form1
         If sender.Checked = True Or blModelChangedOnceDone = False Then ModelChanged(sender, e)
     End Sub
 
-    Private Sub rdoModelS71_CheckedChanged(sender As Object, e As EventArgs) Handles rdoModelM60.CheckedChanged, rdoModelBU60D.CheckedChanged, rdoModelS71.CheckedChanged, rdoModelBU71D.CheckedChanged, rdoModelM61.CheckedChanged, rdoModelBU61D.CheckedChanged, rdoModelM62.CheckedChanged, rdoModelS72.CheckedChanged, rdoModelBU61DE.CheckedChanged, rdoModelM61E.CheckedChanged, rdoModelBU71DE.CheckedChanged, rdoModelS71E.CheckedChanged, rdoModelBU60DE.CheckedChanged, rdoModelBU70DE.CheckedChanged, rdoModelM60E.CheckedChanged, rdoModelS70E.CheckedChanged, rdoModelM80.CheckedChanged
+    Private Sub rdoModel_CheckedChanged(sender As Object, e As EventArgs) Handles rdoModelM60.CheckedChanged, rdoModelBU60D.CheckedChanged, rdoModelS71.CheckedChanged, rdoModelBU71D.CheckedChanged, rdoModelM61.CheckedChanged, rdoModelBU61D.CheckedChanged, rdoModelM62.CheckedChanged, rdoModelS72.CheckedChanged, rdoModelBU61DE.CheckedChanged, rdoModelM61E.CheckedChanged, rdoModelBU71DE.CheckedChanged, rdoModelS71E.CheckedChanged, rdoModelBU60DE.CheckedChanged, rdoModelBU70DE.CheckedChanged, rdoModelM60E.CheckedChanged, rdoModelS70E.CheckedChanged, rdoModelM80.CheckedChanged
         ' CheckedChanged fires on both the radio losing and the one gaining the check; only the
         ' checked one calls ModelChanged.
         If sender.checked = True Then ModelChanged(sender, e)

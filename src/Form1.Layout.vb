@@ -172,7 +172,7 @@ Partial Public Class Form1
         Call GetSelectedModelType()
         LayoutChange()
 
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             '行数チェック
             If dgv.RowCount <> CH_467N_MAX Then
                 dgv.Rows.Clear()
@@ -184,7 +184,7 @@ Partial Public Class Form1
                     InitChData(ch)
                 Next
             End If
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             If dgv.RowCount <> CH_467E_MAX Then
                 dgv.Rows.Clear()
                 For ch = 1 To CH_467E_MAX
@@ -193,7 +193,7 @@ Partial Public Class Form1
                     InitChData(ch)
                 Next
             End If
-        ElseIf selectedCat = _cat351N Then
+        ElseIf selectedCat = CAT_351N Then
             '行数チェック
             If dgv.RowCount <> CH_351N_MAX Then
                 dgv.Rows.Clear()
@@ -217,7 +217,7 @@ Partial Public Class Form1
                 dgv(4, 14).Style.BackColor = Color.Gray
                 dgv(5, 14).Style.BackColor = Color.Gray
             End If
-        ElseIf selectedCat = _cat351E Then
+        ElseIf selectedCat = CAT_351E Then
             '行数チェック
             If dgv.RowCount <> CH_351E_MAX Then
                 dgv.Rows.Clear()
@@ -251,7 +251,7 @@ Partial Public Class Form1
         For idx = 0 To arSettingItemsList.GetLength(0) - 1
             If arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 0 OrElse arSettingItemsList(idx, DIM_POS_PUT_TYPE) = 1 Then
                 ' チェックボックス
-                If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+                If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
                     chkSettings(idx).Visible = True
                     lblSettings(idx).Visible = False
                 Else
@@ -268,7 +268,7 @@ Partial Public Class Form1
                 ' show the checkbox for them.
                 cmbSettings(idx).Tag = False
                 lblSettings(idx).Visible = False
-                If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+                If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
                     chkSettings(idx).Visible = True
                 Else
                     chkSettings(idx).Visible = False
@@ -365,7 +365,7 @@ Partial Public Class Form1
         cmbEmgSiren.SelectedIndex = 1
 
         '拠点CH
-        If selectedCat = _cat351N Then
+        If selectedCat = CAT_351N Then
             '351N
             cmbBousaiCh.Items.AddRange(strChNumber351N)
             For ch = 0 To 4

@@ -466,7 +466,7 @@ Partial Public Class Form1
 
         ' Models of the 467 category need distributor text. Close does not end this method, so the
         ' rest of Load still runs.
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
             If txtDistributor.Text = "" Then
                 MessageBox.Show("起動できません", "ERROR")
                 Me.Close()
@@ -503,7 +503,7 @@ Partial Public Class Form1
         lblVer.Visible = val
         lblReceiptNo.Visible = val
         lblDSP.Visible = val
-        CsmTextBox.Visible = val
+        txtCSM.Visible = val
         txtSER.Visible = val
         txtVer.Visible = val
         txtReceiptNo.Visible = val
@@ -535,13 +535,13 @@ Partial Public Class Form1
         strCh(ch) = "A500030000000000000000000000000000000000000000000000000000000000"
         ' Refreshes selectedCat before it is tested.
         GetSelectedModelType()
-        If selectedCat = _cat351N Then
+        If selectedCat = CAT_351N Then
             If ch >= CH_351N_SKY_MIN Then
                 ' Mid is 1-based, so positions 5 and 6 are the third byte of the hex record. Sky
                 ' channels at or above the model's SKY_MIN index get "00" there instead of "03".
                 Mid(strCh(ch), 5, 2) = "00"
             End If
-        ElseIf selectedCat = _cat351E Then
+        ElseIf selectedCat = CAT_351E Then
             If ch >= CH_351E_SKY_MIN Then
                 Mid(strCh(ch), 5, 2) = "00"
             End If

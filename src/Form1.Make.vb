@@ -236,7 +236,7 @@ Partial Public Class Form1
 
         ' Other categories always return all FF. Column 7 gives the byte offset marked "A5" for
         ' each unchecked item.
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
 
             Dim i As Integer
             Dim intNum As Integer
@@ -296,7 +296,7 @@ Partial Public Class Form1
 
     Private Function MakeAppearRptCh() As String
         GetSelectedModelType()
-        If selectedCat = _cat467E Then
+        If selectedCat = CAT_467E Then
             If cmbAppearRptCh.SelectedIndex = 0 Then
                 strAppearRptCh = "00"
             Else
@@ -505,25 +505,25 @@ Partial Public Class Form1
         ' A5 selects the last entry of the assignment list. Other values above the category
         ' maximum fall back to 0.
         If i = &HA5 Then
-            If selectedCat = _cat467N Then
+            If selectedCat = CAT_467N Then
                 i = arChAssignN.Length - 1
-            ElseIf selectedCat = _cat467E Then
+            ElseIf selectedCat = CAT_467E Then
                 i = arChAssignE.Length - 1
             End If
         Else
-            If selectedCat = _cat467N Then
+            If selectedCat = CAT_467N Then
                 If i > CH_467N_MAX Then
                     i = 0
                 End If
-            ElseIf selectedCat = _cat467E Then
+            ElseIf selectedCat = CAT_467E Then
                 If i > CH_467E_MAX Then
                     i = 0
                 End If
-            ElseIf selectedCat = _cat351N Then
+            ElseIf selectedCat = CAT_351N Then
                 If i > CH_351N_MAX Then
                     i = 0
                 End If
-            ElseIf selectedCat = _cat351E Then
+            ElseIf selectedCat = CAT_351E Then
                 If i > CH_351E_MAX Then
                     i = 0
                 End If
@@ -531,9 +531,9 @@ Partial Public Class Form1
 
         End If
         ' For the 351 categories the value is only range-checked, and column 7 is not set.
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             dgv(7, ch - 1).Value = arChAssignN(i)
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             dgv(7, ch - 1).Value = arChAssignE(i)
         End If
 

@@ -52,7 +52,7 @@ Partial Public Class Form1
                 ' categories and leave the checkbox as it is. Elsewhere they hide the checkbox.
                 If arSettingItemsList(i, DIM_POS_PUT_TYPE) = 2 Then    'ショートカットキー用（Settings項目ではない⇒インデックス用数値があるため以降の処理を行う）
                     chkSettings(i).Visible = False      ' →カバーインデックス数値がラベルやコンボの中に表示されてしまうため
-                ElseIf selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+                ElseIf selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
                     'Settings項目のCHｘラベル非表示
                     lblSettings(i).Visible = False
                 Else
@@ -64,7 +64,7 @@ Partial Public Class Form1
         txtDistributor.Visible = False
 
         ' The 467 categories widen the grid by 100 (789 against 689) to make room for chAssign.
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
             dgv.Width = 789
             chAssign.Visible = True
             dgv.Left = 15
@@ -132,7 +132,7 @@ Partial Public Class Form1
                 ' gives 0 and the item shows on every model. Each set bit hides the item unless
                 ' its own model test passes. Hiding is never undone in this loop, so the item
                 ' shows only when every set bit's test passes. For example, "5" = 1 + 4 shows only
-                ' for CAB_MOBILE in _cat467N or _cat467E.
+                ' for CAB_MOBILE in CAT_467N or CAT_467E.
                 strWork8bit = arSettingItemsList(i, DIM_POS_ENABLED)   '表示対象機種をBit.Field化したものを取得
 
                 ' Bit 1 hides the item whenever the unit is not CAB_MOBILE, whatever the existing
@@ -156,7 +156,7 @@ Partial Public Class Form1
                         lblSettings(i).Visible = False
                     End If
                 End If
-                If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+                If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
                 Else
                     If Val("&H" & strWork8bit) And 4 Then           'Not 467 ⇒ 351で立ちビットでチェック
                         cmbSettings(i).Visible = False
@@ -165,7 +165,7 @@ Partial Public Class Form1
                         lblSettings(i).Visible = False
                     End If
                 End If
-                If selectedCat = _cat351N OrElse selectedCat = _cat351E Then
+                If selectedCat = CAT_351N OrElse selectedCat = CAT_351E Then
                 Else
                     If Val("&H" & strWork8bit) And 8 Then           'Not 351
                         cmbSettings(i).Visible = False
@@ -412,18 +412,18 @@ Partial Public Class Form1
         End If
 
         'チャンネルラベル変更対応（アプリ専用の追加）
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
 
             For iInd = 0 To strChNumber467N.Length - 1
                 strChNumberOnlyNumber(iInd) = strChNumber467N(iInd)
                 strChNumberWithUnder1ch(iInd) = strChNumber467N(iInd)
             Next
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             For iInd = 0 To strChNumber467E.Length - 1
                 strChNumberOnlyNumber(iInd) = strChNumber467E(iInd)
                 strChNumberWithUnder1ch(iInd) = strChNumber467E(iInd)
             Next
-        ElseIf selectedCat = _cat351N Then
+        ElseIf selectedCat = CAT_351N Then
             For iInd = 0 To strChNumber351N.Length - 1
                 strChNumberOnlyNumber(iInd) = strChNumber351N(iInd)
                 strChNumberWithUnder1ch(iInd) = strChNumber351N(iInd)
@@ -543,11 +543,11 @@ Partial Public Class Form1
 
         ' Always cleared, but filled only for the 467 categories, where chAssign is shown.
         chAssign.Items.Clear()
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             For Each strChWork In arChAssignN
                 chAssign.Items.Add(strChWork)
             Next
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             For Each strChWork In arChAssignE
                 chAssign.Items.Add(strChWork)
             Next

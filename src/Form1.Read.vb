@@ -35,10 +35,10 @@ Partial Public Class Form1
         End If
 
         'Read machine information
-        If CsmTextBox.Visible Then
+        If txtCSM.Visible Then
             strRx = SerialIO.SioSendData("AL~CSM", 100)
             If String.IsNullOrEmpty(strRx) Then GoTo SIO_NG
-            CsmTextBox.Text = strRx
+            txtCSM.Text = strRx
         End If
         If txtSER.Visible Then
             strRx = SerialIO.SioSendData("AL~SER", 100)
@@ -59,7 +59,7 @@ Partial Public Class Form1
         GetSelectedModelType()
         ' The writer check runs for 467N and 467E, for the distributor text "*俺", or when
         ' thisIsMyPc is 1. Other models skip it.
-        If Not (selectedCat <> _cat467N AndAlso selectedCat <> _cat467E AndAlso txtDistributor.Text <> "*俺") _
+        If Not (selectedCat <> CAT_467N AndAlso selectedCat <> CAT_467E AndAlso txtDistributor.Text <> "*俺") _
             OrElse thisIsMyPc = 1 Then
             strRx = SerialIO.SioSendData("AL~F0450R", 1000)
             If String.IsNullOrEmpty(strRx) Then GoTo SIO_NG
@@ -84,9 +84,9 @@ Partial Public Class Form1
         ' There are 17 steps every model takes, plus two more for 467N, 467E and 351E. The extra
         ' one for the other models is only the spare unit that the step trick needs.
         ProgressBar.Maximum = 17
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
             ProgressBar.Maximum = ProgressBar.Maximum + 3
-        ElseIf selectedCat = _cat351E Then
+        ElseIf selectedCat = CAT_351E Then
             ProgressBar.Maximum = ProgressBar.Maximum + 3
         Else
             ProgressBar.Maximum = ProgressBar.Maximum + 1
@@ -132,7 +132,7 @@ Partial Public Class Form1
 
         ProgressBar.Value += 2 : ProgressBar.Value -= 1
 
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
             strRx = SerialIO.SioSendData("AL~F0100M", 1000)
             If String.IsNullOrEmpty(strRx) Then GoTo SIO_NG
             If strRx.Length <> 512 Then GoTo SIO_NG
@@ -194,7 +194,7 @@ Partial Public Class Form1
             strRx = Mid(strRx, 65)
         Next
 
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E OrElse selectedCat = _cat351E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E OrElse selectedCat = CAT_351E Then
             strRx = SerialIO.SioSendData("AL~F2800L", 1000)
             If String.IsNullOrEmpty(strRx) Then GoTo SIO_NG
             If strRx.Length <> 2048 Then GoTo SIO_NG
@@ -205,7 +205,7 @@ Partial Public Class Form1
             Next
         End If
 
-        If selectedCat = _cat351E Then
+        If selectedCat = CAT_351E Then
             strRx = SerialIO.SioSendData("AL~F2C00L", 1000)
             If String.IsNullOrEmpty(strRx) Then GoTo SIO_NG
             If strRx.Length <> 2048 Then GoTo SIO_NG
@@ -218,13 +218,13 @@ Partial Public Class Form1
         End If
 
         ' The number of channels loaded depends on the model: 65, 75, 35 or 97.
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             chNum = CH_467N_MAX
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             chNum = CH_467E_MAX
-        ElseIf selectedCat = _cat351N Then
+        ElseIf selectedCat = CAT_351N Then
             chNum = CH_351N_MAX
-        ElseIf selectedCat = _cat351E Then
+        ElseIf selectedCat = CAT_351E Then
             chNum = CH_351E_MAX
         End If
         For i As Integer = 1 To chNum

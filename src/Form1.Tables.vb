@@ -22,10 +22,10 @@ Partial Public Class Form1
     Private thisIsMyPc As Integer = 0
     Private cpu As New RX113_CPU()
     Private CAT_UNKNOWN As Integer = 0
-    Private _cat467N As Integer = 1
-    Private _cat467E As Integer = 2
-    Private _cat351N As Integer = 3
-    Private _cat351E As Integer = 4
+    Private CAT_467N As Integer = 1
+    Private CAT_467E As Integer = 2
+    Private CAT_351N As Integer = 3
+    Private CAT_351E As Integer = 4
     Private CAB_UNKNOWN As Integer = 0
     Private CAB_HANDY As Integer = 1
     Private CAB_MOBILE As Integer = 2

@@ -28,7 +28,7 @@ Partial Public Class Form1
         ' An empty reply to the model query means the radio did not answer, so nothing is written.
         If String.IsNullOrEmpty(strRx) Then GoTo goError
         GetSelectedModelType()
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
             '-----467NまたはEなら
             If strRx = "Locked" Then
                 MsgBox("無線機のロックを解除してください")
@@ -59,20 +59,20 @@ Partial Public Class Form1
             End If
         End If
 
-        If CsmTextBox.Visible Then
-            If Not CsmTextBox.Text = "" Then    'DR-DPM61ではCSMは省略可能
+        If txtCSM.Visible Then
+            If Not txtCSM.Text = "" Then    'DR-DPM61ではCSMは省略可能
                 strRx = SerialIO.SioSendData("AL~CSM", 100)
                 If String.IsNullOrEmpty(strRx) Then GoTo goError
                 ' The CSM is written only when it differs from the radio's value and the user
                 ' confirms. The default button is No. Declining skips only this step.
-                If Not CsmTextBox.Text = strRx Then
+                If Not txtCSM.Text = strRx Then
                     Dim result As DialogResult = MessageBox.Show("[" & strRx & "]" & "が書かれていますがCSMを上書きしますか？",
                                                                      "上書き確認",
                                                                      MessageBoxButtons.YesNo,
                                                                      MessageBoxIcon.Question,
                                                                      MessageBoxDefaultButton.Button2)
                     If result = DialogResult.Yes Then
-                        strRx = SerialIO.SioSendData("AL~CSM" & CsmTextBox.Text, 1000)
+                        strRx = SerialIO.SioSendData("AL~CSM" & txtCSM.Text, 1000)
                         If Not strRx = "OK" Then
                             GoTo goError
                         End If
@@ -101,7 +101,7 @@ Partial Public Class Form1
             End If
         End If
 
-        If (selectedCat = _cat467N) OrElse (selectedCat = _cat467E) Then
+        If (selectedCat = CAT_467N) OrElse (selectedCat = CAT_467E) Then
             strRx = SerialIO.SioSendData("AL~F0450R", 1000)
             If String.IsNullOrEmpty(strRx) Then GoTo goError
             ' The first 32 characters of this 128-character block are the distributor tag as
@@ -131,16 +131,16 @@ Partial Public Class Form1
         ' common steps, channels are added per model, and the 467 "+3" covers the two hide-setmode
         ' writes and the distributor write.
         ProgressBar.Maximum = 233
-        If selectedCat = _cat467N Then
+        If selectedCat = CAT_467N Then
             ProgressBar.Maximum += CH_467N_MAX + 3
             cntCH = CH_467N_MAX
-        ElseIf selectedCat = _cat467E Then
+        ElseIf selectedCat = CAT_467E Then
             ProgressBar.Maximum += CH_467E_MAX + 3
             cntCH = CH_467E_MAX
-        ElseIf selectedCat = _cat351N Then
+        ElseIf selectedCat = CAT_351N Then
             ProgressBar.Maximum += CH_351N_MAX
             cntCH = CH_351N_MAX
-        ElseIf selectedCat = _cat351E Then
+        ElseIf selectedCat = CAT_351E Then
             ProgressBar.Maximum += CH_351E_MAX
             cntCH = CH_351E_MAX
         End If
@@ -205,7 +205,7 @@ Partial Public Class Form1
         ProgressBar.Value += 2
         ProgressBar.Value -= 1
 
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
             ' Only the 467 models take the 256-character hide-setmode data, as two 128-character
             ' blocks.
             If Not SerialIO.SioSendData("AL~F0100W" & Mid(strHideSetmode, 1, 128), 500) = "OK" Then GoTo goError
@@ -305,12 +305,12 @@ Partial Public Class Form1
         ProgressBar.Value += 2
         ProgressBar.Value -= 1
         '-------------------------------------------end-Screen Special Function-------------------------
-        If selectedCat = _cat467N OrElse selectedCat = _cat467E OrElse isEnableScrSp Then
+        If selectedCat = CAT_467N OrElse selectedCat = CAT_467E OrElse isEnableScrSp Then
             'Setup for Distributor
             mcmd = MakeCharacters2hex(txtDistributor.Text)
             If Not SerialIO.SioSendData("AL~F0450W" & mcmd, 500) = "OK" Then GoTo goError
             ' The progress step is counted only for 467, matching the "+3" in Maximum.
-            If selectedCat = _cat467N OrElse selectedCat = _cat467E Then
+            If selectedCat = CAT_467N OrElse selectedCat = CAT_467E Then
                 ProgressBar.Value += 2
                 ProgressBar.Value -= 1
             End If

@@ -93,7 +93,7 @@ Public Class RadioTests
                         Assert.True(f.chkScrSp.Checked)
                         Assert.Equal({2, 9, 4, 1}, {f.cmbScrSpType.SelectedIndex, f.cmbScrSpGrp.SelectedIndex, f.cmbScrSpCode.SelectedIndex, f.cmbScrSpVisible.SelectedIndex})
                         Assert.Equal("AB", f.txtScrSpName.Text)
-                        Assert.Equal({"0", "0", "1.00", "1.00"}, {f.CsmTextBox.Text, f.txtSER.Text, f.txtVer.Text, f.txtDSP.Text})
+                        Assert.Equal({"0", "0", "1.00", "1.00"}, {f.txtCSM.Text, f.txtSER.Text, f.txtVer.Text, f.txtDSP.Text})
                     End Sub)
         End Using
     End Sub
